@@ -1,0 +1,150 @@
+Imports System.IO
+Imports System.Text
+
+Partial Public Class Form1
+    Inherits Form
+
+    Public Sub saveData()
+        Try
+            tongjiy = ""
+            tongff.Clear()
+            Dim d As New StringBuilder
+            For Each dv As DataGridViewRow In Me.DataGridView1.Rows
+                Dim notgrid As Integer = dv.Cells.Count - 2
+                Dim flagTjy As Boolean
+                Dim flag As Boolean
+                Dim flagTff As Boolean
+                ' Columns 0 and 1 are skipped and the last column is added after this loop, so
+                ' each row is fields 2..last joined by "," and ended by "|".
+                For cnt As Integer = 2 To notgrid
+                    flag = DataGridView1.Columns(cnt).Name.Contains(LookupString(3754))
+                    ' A matching column is written as an empty field but keeps its comma, so field
+                    ' positions stay aligned.
+                    If Not flag Then
+                        d.Append(dv.Cells(cnt).Value)
+                    End If
+                    d.Append(",")
+                    If DataGridView1.Columns(cnt).Name.Contains(LookupString(3674)) Then
+                        '新增默认值
+                        flagTff = tongff.ContainsKey(CStr(dv.Cells(cnt).Value))
+                        ' tongff is a seen-set, so each category value enters tongjiy only once,
+                        ' in first-seen order.
+                        If Not flagTff Then
+                            flagTjy = tongjiy = ""
+                            If flagTjy Then
+                                tongjiy = dv.Cells(cnt).Value
+                            Else
+                                tongjiy = tongjiy + "|" + dv.Cells(cnt).Value
+                            End If
+                            tongff.Add(CStr(dv.Cells(cnt).Value), CStr(dv.Cells(cnt).Value))
+                        End If
+                    End If
+                Next
+                d.Append(dv.Cells(dv.Cells.Count - 1).Value)
+                d.Append("|")
+            Next
+            d.Replace(LookupString(12408), "")
+            ' A nonzero _blankCount skips the file writes and picker refresh for this one call; it
+            ' is reset only when no exception occurs.
+            If _blankCount = 0 Then
+                File.WriteAllText(String.Format(LookupString(1314), AppContext.AppOptions.AppPath), AppContext.AppOptions.EncryptString(d.ToString(), LookupString(11982), LookupString(12002)))
+                ComboBox1.Items.Clear()
+                ComboBox1.Items.AddRange(tongjiy.Split(New Char() {ControlChars.Cr}))
+                File.WriteAllText(String.Format(LookupString(3336), AppContext.AppOptions.AppPath), tongjiy, Encoding.Default)
+            End If
+            _blankCount = 0
+        Catch ex As Exception
+            '保存失败!
+        End Try
+        ' Outside the Try, so the totals refresh even when saving fails.
+        ttdd()
+    End Sub
+
+    Public Sub ttdd()
+        tongji.Clear()
+        For jy As Integer = 0 To Me.DataGridView1.Rows.Count - 1
+            Try
+                ' Removing "-" and "'" merges keys, e.g. "A-B" and "AB" count together. A row
+                ' whose cell value is Nothing throws here and is left out of the totals.
+                Dim key As String = Me.DataGridView1.Rows(jy).Cells(2).Value.ToString().Replace("-", "").Replace("'", "")
+                Dim flag As Boolean
+                Dim flagT As Boolean
+                flagT = key <> ""
+                If flagT Then
+                    flag = tongji.ContainsKey(key)
+                    If flag Then
+                        tongji(key) = tongji(key) + 1
+                    Else
+                        tongji.Add(key, 1)
+                    End If
+                Else
+                    ' Rows with an empty key are totalled under this fixed bucket.
+                    If tongji.ContainsKey("行业苦力") Then
+                        tongji("行业苦力") = tongji("行业苦力") + 1
+                    Else
+                        tongji.Add("行业苦力", 1)
+                    End If
+                End If
+            Catch exy As Exception
+                '没有记录
+            End Try
+        Next
+
+        Dim s As String = "行业统计信息，记录数：" & Me.DataGridView1.Rows.Count.ToString() & LookupString(12450)
+        For Each kv As KeyValuePair(Of String, Integer) In tongji
+            Console.WriteLine(kv.Key & LookupString(12458) & CStr(kv.Value))
+            s = s & kv.Key & LookupString(12464) & kv.Value.ToString() & LookupString(12450)
+        Next
+        Me.Label1.Text = s
+    End Sub
+
+    Private Sub HandleExportClick(ByVal e As Object, ByVal g As System.EventArgs)
+        outports()
+    End Sub
+
+    Private Sub HandleImportClick2(ByVal e As Object, ByVal g As System.EventArgs) Handles btimport.Click
+        importsData()
+    End Sub
+
+    Public Sub delData()
+        Dim ck As Boolean
+        ck = MsgBox("是否删除当前行数据", MsgBoxStyle.YesNo, "提示") = MsgBoxResult.Yes
+        If Not ck Then Return
+        Dim big As Integer = Me.DataGridView1.Rows.Count - 1
+        ' Walk backwards so RemoveAt does not shift rows not yet visited.
+        For k As Integer = big To 0 Step -1
+            ' The cache entry is removed before the row, while its cells can still be read; its
+            ' key is the two cell values joined with no separator.
+            If CBool(Me.DataGridView1.Rows(k).Cells(0).Value) Then
+                '处理缓存
+                AppContext.AppOptions.CachePool.Remove(CStr(Me.DataGridView1.Rows(k).Cells(LookupString(3706)).Value + Me.DataGridView1.Rows(k).Cells(LookupString(3726)).Value))
+                Me.DataGridView1.Rows.RemoveAt(k)
+            End If
+        Next
+        saveData()
+    End Sub
+
+    Private Sub HandleDeleteClick(ByVal e As Object, ByVal g As System.EventArgs)
+        delData()
+    End Sub
+
+    Private Sub HandleResize(ByVal e As Object, ByVal g As System.EventArgs)
+        ' Mode 0 uses the working area and mirrors it into the size boxes.
+        AppContext.AppOptions.FullScreenMode = 0
+        AppContext.AppOptions.IsCustomSize = False
+        AppContext.AppOptions.IsCustomSize = False
+        AppContext.AppOptions.ScreenWidth = SystemInformation.WorkingArea.Width
+        AppContext.AppOptions.ScreenHeight = SystemInformation.WorkingArea.Height
+        TextBox1.Text = CStr(SystemInformation.WorkingArea.Width)
+        TextBox2.Text = CStr(SystemInformation.WorkingArea.Height)
+    End Sub
+
+    Private Sub RestoreWindowSize(ByVal e As Object, ByVal g As System.EventArgs)
+        ' Mode 1 uses the full primary monitor size; the size boxes are left unchanged.
+        AppContext.AppOptions.FullScreenMode = 1
+        AppContext.AppOptions.IsCustomSize = False
+        AppContext.AppOptions.ScreenWidth = SystemInformation.PrimaryMonitorSize.Width
+        AppContext.AppOptions.ScreenHeight = SystemInformation.PrimaryMonitorSize.Height
+    End Sub
+
+End Class

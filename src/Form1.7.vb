@@ -1,0 +1,124 @@
+Imports System.Management
+Imports Microsoft.Win32
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Public Sub OpenRemoteDesktopxp(ByVal row As DataGridViewRow, ByVal IsCheck As Boolean)
+        Try
+            If row Is Nothing Then
+                Exit Sub
+            End If
+            ' The limit is checked against the row's position in the grid, not the number of open
+            ' sessions. Level 0 allows rows 0–4 (5 servers) and level 100 allows rows 0–7 (8
+            ' servers). LimitWarned makes the message appear only once.
+            If AppContext.AppOptions.LicenseLevel = 0 Then
+                If row.Index > 4 Then
+                    If Not AppContext.AppOptions.LimitWarned Then
+                        AppContext.AppOptions.LimitWarned = True
+                        MsgBox("当前版本最多只能打开5台服务器！", MsgBoxStyle.OkOnly)
+                    End If
+                    Exit Sub
+                End If
+            End If
+            If AppContext.AppOptions.LicenseLevel = 100 Then
+                If row.Index > 7 Then
+                    If Not AppContext.AppOptions.LimitWarned Then
+                        AppContext.AppOptions.LimitWarned = True
+                        MsgBox("当前版本最多只能打开8台服务器！", MsgBoxStyle.OkOnly)
+                    End If
+                    Exit Sub
+                End If
+            End If
+        Catch ex As Exception
+
+        End Try
+        Try
+            Dim serverip As String() = row.Cells("内网IP").Value.ToString.Split(":"c)
+            Dim port As Integer = 3389
+            Dim portSingle As Boolean = serverip.Length = 2 'IP上面有端口
+            If portSingle = True Then
+                If Not Integer.TryParse(serverip(1), port) Then
+                    port = 3389
+                End If
+            End If
+            If AppContext.AppOptions.EmbedInTabs Then
+                ' The key includes the account, so the same host and port under a different
+                ' account counts as a separate session.
+                Dim key As String = String.Format("{0}:{1}:{2}", serverip(0), port, row.Cells("管理帐号").Value)
+                ' True means no session is recorded yet for this key.
+                Dim IsExistServer As Boolean = Not AppContext.AppOptions.OpenSessions.ContainsKey(key)
+                If IsExistServer = True Then
+                    Dim tabkey As String = ""
+                    ' This tab name must match the name rebuilt in the Else branch below, or the
+                    ' existing tab is never found.
+                    If row.Cells("名称").Value <> "" Then
+                        tabkey = row.Cells("名称").Value + "." + serverip(0)
+                    Else
+                        tabkey = serverip(0) & ":" & port.ToString
+                    End If
+                    Dim newdMainTabPage As New TabPage()
+                    newdMainTabPage.Name = tabkey
+                    newdMainTabPage.Text = tabkey & " "
+                    Dim ocrdp As New rdpaxp
+                    newdMainTabPage.Controls.Add(ocrdp.rdp)
+                    labelrdp.TabControl1.Controls.Add(newdMainTabPage)
+                    labelrdp.TabControl1.SelectedTab = newdMainTabPage  '视图自动跳到新标签
+                    ' The control is 30 px narrower and 90 px shorter than the window size set
+                    ' below. Non-numeric text throws here, and the outer Catch drops the open
+                    ' silently.
+                    ocrdp.rdp.Width = Me.TextBox1.Text - 30
+                    ocrdp.rdp.Height = Me.TextBox2.Text - 90
+                    ocrdp.TabPages = newdMainTabPage
+                    ' Reading Handle forces the tab's window handle to be created before it is
+                    ' used as the key.
+                    Dim IsExistTab As Boolean = Not AppContext.AppOptions.OpenTabs.ContainsKey(newdMainTabPage.Handle)
+                    If IsExistTab = True Then
+                        AppContext.AppOptions.OpenTabs.Add(newdMainTabPage.Handle, ocrdp.rdp)
+                    End If
+                    ocrdp.IsCheck = IsCheck
+                    ocrdp.Connect(serverip(0), CStr(port), CStr(row.Cells("管理帐号").Value), CStr(row.Cells("管理密码").Value), row)
+                    labelrdp.DesiredTop = 0
+                    labelrdp.DesiredLeft = 0
+                    labelrdp.DesiredWidth = Integer.Parse(TextBox1.Text)
+                    labelrdp.DesiredHeight = CInt(TextBox2.Text)
+                    labelrdp._keepAlive = True
+                    labelrdp.Show()
+                    labelrdp.Text = tabkey & " - 远程桌面"
+                Else
+                    '遍历所有已经打开的tab
+                    For Each Found As TabPage In labelrdp.TabControl1.TabPages
+                        Dim ocrdptab As String = ""
+                        If row.Cells("名称").Value <> "" Then
+                            ocrdptab = row.Cells("名称").Value + "." + serverip(0)
+                        Else
+                            ocrdptab = serverip(0) & ":" & port.ToString
+                        End If
+                        If Found.Name = ocrdptab Then
+                            labelrdp.TabControl1.SelectedTab = Found
+                        End If
+                    Next
+                    labelrdp.WindowState = FormWindowState.Normal
+                End If
+            Else
+                Dim cr As RemoteDesktopxp = Nothing
+                Dim key As String = String.Format("{0}:{1}:{2}", serverip(0), port, row.Cells("管理帐号").Value)
+                Dim IsNewSession As Boolean = Not AppContext.AppOptions.OpenSessions.ContainsKey(key)
+                If IsNewSession = True Then
+                    cr = New RemoteDesktopxp
+                    cr.Server = serverip(0)
+                    cr.Mstscport = port
+                    cr.plk = TextBox1.Text
+                    cr.plg = TextBox2.Text
+                    cr.UserName = row.Cells("管理帐号").Value
+                    cr.Password = row.Cells("管理密码").Value
+                    cr.row = row
+                    cr.IsCheck = IsCheck
+                    cr.Show()
+                End If
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+End Class

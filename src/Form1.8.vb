@@ -1,0 +1,144 @@
+Imports System.Security.Cryptography
+Imports System.Web
+Imports Microsoft.Win32
+Imports System.Management
+Imports System.Runtime.InteropServices
+Imports System.Data.OleDb
+Imports System.Globalization
+Imports NPOI
+Imports NPOI.SS.UserModel
+Imports NPOI.HSSF.UserModel
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Visible rows only. When _isImporting is True, every visible row is checked; otherwise each
+    ''' visible row's check is inverted. The flag flips after each call, so calls alternate between
+    ''' the two modes.
+    ''' </summary>
+    Public Sub SelectAllOrRe()
+        Dim flag As Boolean = _isImporting
+        If flag Then
+            For Each r As DataGridViewRow In RemoteDataGrid.Rows
+                Dim b As Boolean = r.Visible
+                If b Then
+                    r.Cells(LookupString(3642)).Value = True
+                End If
+            Next
+        Else
+            For Each r As DataGridViewRow In RemoteDataGrid.Rows
+                Dim b As Boolean = r.Visible
+                If b Then
+                    r.Cells(LookupString(3642)).Value = Not r.Cells(LookupString(3642)).Value
+                End If
+            Next
+        End If
+        _isImporting = Not _isImporting
+    End Sub
+
+    Private Sub ActivateAndRefresh(sender As Object, e As EventArgs)
+        Show()
+        Activate()
+    End Sub
+
+    Private Sub HandleFormLoad(sender As Object, e As EventArgs)
+        Close()
+    End Sub
+
+    Private Sub HandleImportClick(sender As Object, e As EventArgs)
+        importsData()
+    End Sub
+
+    Private Sub HandleExportClick2(sender As Object, e As EventArgs)
+        outports()
+    End Sub
+
+    Private Sub HandleDeleteClick2(sender As Object, e As EventArgs)
+        delData()
+    End Sub
+
+    Private Sub HandleOpenSelectClick(sender As Object, e As EventArgs)
+        ' Reset on every click so a value set by another action does not carry into
+        ' OpenSelectData.
+        AppContext.AppOptions.OpenAllFlag = False
+        OpenSelectData()
+    End Sub
+
+    Private Sub HandleCellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+        Try
+            ' Skips the header row (-1) and column 0, the checkbox column.
+            Dim flag As Boolean = e.RowIndex > -1 AndAlso e.ColumnIndex > 0
+            If flag Then
+                Dim flag2 As Boolean = RemoteDataGrid.Columns(e.ColumnIndex).Name.Equals(LookupString(3658))
+                If flag2 Then
+                    Try
+                        Form2.xgid = e.RowIndex
+                    Catch ex As Exception
+                    End Try
+                    Try
+                        ' These fields share one Try, so a Nothing cell leaves the fields after it
+                        ' unfilled but still opens the dialog.
+                        Form2.ComboBox1.Text = RemoteDataGrid.Rows(e.RowIndex).Cells(LookupString(3674)).Value.ToString()
+                        Form2.TextBox1.Text = RemoteDataGrid.Rows(e.RowIndex).Cells(LookupString(3682)).Value.ToString()
+                        Form2.TextBox2.Text = RemoteDataGrid.Rows(e.RowIndex).Cells(LookupString(3692)).Value.ToString()
+                        Form2.TextBox3.Text = RemoteDataGrid.Rows(e.RowIndex).Cells(LookupString(12642)).Value.ToString()
+                        Form2.TextBox4.Text = RemoteDataGrid.Rows(e.RowIndex).Cells(LookupString(3726)).Value.ToString()
+                        Form2.TextBox5.Text = RemoteDataGrid.Rows(e.RowIndex).Cells(LookupString(3740)).Value.ToString()
+                    Catch ex As Exception
+                    End Try
+                    Try
+                        Dim flag3 As Boolean = RemoteDataGrid.Rows(e.RowIndex).Cells(LookupString(3762)).Value.ToString() <> ""
+                        If flag3 Then
+                            Form2.TextBox6.Text = RemoteDataGrid.Rows(e.RowIndex).Cells(LookupString(3762)).Value.ToString()
+                        End If
+                    Catch ex As Exception
+                    End Try
+                    Try
+                        Form2.Text = LookupString(3658)
+                        Form2.Button1.Text = LookupString(3666)
+                    Catch ex As Exception
+                    End Try
+                    ' Modal, so the grid stays blocked until the editor closes.
+                    Form2.ShowDialog()
+                Else
+                    Dim flag4 As Boolean = RemoteDataGrid.Columns(e.ColumnIndex).Name.Equals(LookupString(3762))
+                    If flag4 Then
+                        ' Only rows already painted red can be renewed.
+                        Dim flag5 As Boolean = RemoteDataGrid.Rows(e.RowIndex).DefaultCellStyle.BackColor = Color.Red
+                        If flag5 Then
+                            Dim dateTime As Date = Now
+                            Dim value As String = CStr(RemoteDataGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
+                            Dim flag6 As Boolean = Not String.IsNullOrEmpty(value) AndAlso Date.TryParse(value, dateTime)
+                            If flag6 Then
+                                ' Compared with the date part of Now, so a date equal to today is
+                                ' not renewed.
+                                Dim flag7 As Boolean = dateTime < Now.Date
+                                If flag7 Then
+                                    value = Replace(value, LookupString(12662), LookupString(1406))
+                                    Try
+                                        ' The invariant culture keeps the parse independent of the
+                                        ' machine's regional settings. If the parse fails, the
+                                        ' cell and its red colour stay unchanged.
+                                        Dim parsed As Date = Date.ParseExact(value, LookupString(12668), CultureInfo.InvariantCulture)
+                                        ' AddMonths keeps the day where possible and otherwise
+                                        ' clamps to the month's end: 31 Jan becomes 28 or 29 Feb.
+                                        RemoteDataGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = parsed.AddMonths(1).ToString(LookupString(12668))
+                                        RemoteDataGrid.Rows(e.RowIndex).DefaultCellStyle.BackColor = Color.Empty
+                                    Catch ex As Exception
+                                    End Try
+                                End If
+                            End If
+                        End If
+                    Else
+                        ' Any other content click toggles the row's checkbox.
+                        RemoteDataGrid.Rows(e.RowIndex).Cells(0).Value = Not RemoteDataGrid.Rows(e.RowIndex).Cells(0).Value
+                    End If
+                End If
+            Else
+                RemoteDataGrid.Rows(e.RowIndex).Cells(0).Value = Not RemoteDataGrid.Rows(e.RowIndex).Cells(0).Value
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+End Class
