@@ -1,7 +1,7 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub CopyGridToClipboard(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CopyGridToClipboard(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CopyLineToolStripMenuItem.Click
         Dim sb As New System.Text.StringBuilder
 
         For Each row As DataGridViewRow In DataGridView1.Rows
@@ -50,7 +50,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub RefreshResolutionText(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RefreshResolutionText(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         ' When the first option is not selected, the second one is selected and the size boxes
         ' are left unchanged.
         If Not RadioButton1.Checked Then
@@ -62,21 +62,21 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub CenterControls(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CenterControls(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label6.Click
         ' The result is half the working area, rounded down. For example, 1920x1040 gives
         ' 960x520.
         TextBox1.Text = System.Math.Truncate(System.Windows.Forms.SystemInformation.WorkingArea.Width / 2)
         TextBox2.Text = System.Math.Truncate(System.Windows.Forms.SystemInformation.WorkingArea.Height / 2)
     End Sub
 
-    Private Sub SetSplitWidthHeight(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SetSplitWidthHeight(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label7.Click
         ' This is a third of the width and half of the height. For example, 1920x1040 gives
         ' 640x520.
         TextBox1.Text = System.Math.Truncate(System.Windows.Forms.SystemInformation.WorkingArea.Width / 3)
         TextBox2.Text = System.Math.Truncate(System.Windows.Forms.SystemInformation.WorkingArea.Height / 2)
     End Sub
 
-    Private Sub SetThirdWidthHeight(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SetThirdWidthHeight(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label8.Click
         ' 1920x1040 gives 640 and 346, because 1040/3 = 346.67 is truncated.
         TextBox1.Text = System.Math.Truncate(System.Windows.Forms.SystemInformation.WorkingArea.Width / 3)
         TextBox2.Text = System.Math.Truncate(System.Windows.Forms.SystemInformation.WorkingArea.Height / 3)
@@ -94,7 +94,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub SaveSettingsToIni(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveSettingsToIni(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox3.TextChanged
         IniFile.WriteValue(CStr(LookupString(12862)), CStr(LookupString(13304)), TextBox3.Text)
     End Sub
 
@@ -102,7 +102,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OnGridMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnGridMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseDown
         Try
             Dim hts As DataGridView.HitTestInfo = Me.DataGridView1.HitTest(e.X, e.Y)
             ' HitTest gives -1 when the press is not on a data row, for example on a header or
@@ -113,7 +113,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub CopyRowToClipboard(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CopyRowToClipboard(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 复制此行ToolStripMenuItem.Click
         Try
             ' A stored -1 copies nothing. A failed conversion or row lookup goes to the outer
             ' Catch, so nothing is copied and no message is shown.
@@ -157,20 +157,20 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub LoadSavedHost(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LoadSavedHost(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
         AppContext.AppOptions.ConnectChecked = ConnectCheckBox.Checked
     End Sub
 
-    Private Sub LogConnectionInfo(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LogConnectionInfo(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
         ' The Boolean is written as the text "True" or "False".
         IniFile.WriteValue(LookupString(3496), LookupString(13318), CheckBox2.Checked.ToString)
     End Sub
 
-    Private Sub ApplyCheckBoxOption(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ApplyCheckBoxOption(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptionCheckBox.CheckedChanged
         AppContext.AppOptions.ImageOptionChecked = CHKFindImages.Checked
     End Sub
 
-    Private Sub LogCheckboxValue(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LogCheckboxValue(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptionCheckBox.CheckedChanged
         IniFile.WriteValue(LookupString(3496), LookupString(13330), CHKFindImages.Checked.ToString)
     End Sub
 
@@ -193,7 +193,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' The INI file and the shared options get the same text, so both stay in step.
     ''' </summary>
-    Private Sub SaveComboSelection(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveComboSelection(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
         IniFile.WriteValue(LookupString(3496), LookupString(13342), ComboBox2.Text)
         AppContext.AppOptions.ComboText = ComboBox2.Text
     End Sub
@@ -202,7 +202,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ConnectToServer(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ConnectToServer(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Try
             Call GetAndUpdateVariousInfo(LookupString(13352))
         Catch ex As Exception

@@ -9,7 +9,7 @@ Imports System.Diagnostics
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub Form1_SizeChanged(ByVal e As Object, ByVal g As System.EventArgs)
+    Private Sub Form1_SizeChanged(ByVal e As Object, ByVal g As System.EventArgs) Handles Me.SizeChanged
         AppContext.AppOptions.InitBar = True
         ' Stores the screen's working area (taskbar excluded), not the form's size, so every
         ' resize writes the same values until the screen layout changes.

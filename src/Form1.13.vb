@@ -18,7 +18,7 @@ Imports System.Net.Sockets
 Partial Public Class Form1
     Inherits Form
 
-    Private Sub PopulateRows()
+    Friend Sub PopulateRows()
         Dim isEditing As Boolean
         Dim rowIndex As Integer
         rowIndex = 0
@@ -66,7 +66,7 @@ Partial Public Class Form1
         ReadFileAllText()
     End Sub
 
-    Private Sub ResetState()
+    Private Sub ResetState() Handles Button5.Click
         ' The grid and entries are emptied first so the reload starts from an empty list.
         RemoteDataGrid.Rows.Clear()
         AppContext.AppOptions.Entries.Clear()

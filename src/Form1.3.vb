@@ -4,7 +4,7 @@ Imports jdcs
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub HandleLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub HandleLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         Try
             Call myExplorerOpen("powershell.exe get-timezone")
         Catch ex As Exception
@@ -12,12 +12,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub HandleFileDrop(ByVal sender As Object, _
- ByVal e As System.Windows.Forms.DragEventArgs)
+ ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
         Dim myfilenames As String() = CType(e.Data.GetData(DataFormats.FileDrop, False), String())
         Call ReadFileAllText(myfilenames)
     End Sub
 
-    Private Sub HandleFileDragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub HandleFileDragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter
         Dim myCanRead As Boolean = e.Data.GetDataPresent(DataFormats.FileDrop)
         If Not myCanRead Then
             e.Effect = DragDropEffects.None : Return
@@ -42,7 +42,7 @@ Partial Public Class Form1
     End Sub
 
     Public Sub ReadFileAllText()
-        Call ReadFileAllText(String.Format("{0}\service.ini", AppContext.AppOptions.myVersion))
+        Call ReadFileAllText(String.Format(LookupString(1314), AppContext.AppOptions.AppPath))
     End Sub
 
     Public Function DecryptDes(ByVal SourceStr As String, ByVal myKey As String, ByVal myIV As String) As String
@@ -84,7 +84,7 @@ Partial Public Class Form1
                 End If
 
                 Try
-                    Dim decname As String = DecryptDes(s(0), "KEY_HERE", "IV__HERE")
+                    Dim decname As String = DecryptDes(s(0), LookupString(11982), LookupString(12002))
                     s = decname.Split(ControlChars.Cr)
                 Catch ex As Exception
                 End Try

@@ -49,7 +49,7 @@ Partial Public Class Form1
             If _blankCount = 0 Then
                 File.WriteAllText(String.Format(LookupString(1314), AppContext.AppOptions.AppPath), AppContext.AppOptions.EncryptString(d.ToString(), LookupString(11982), LookupString(12002)))
                 ComboBox1.Items.Clear()
-                ComboBox1.Items.AddRange(tongjiy.Split(New Char() {ControlChars.Cr}))
+                ComboBox1.Items.AddRange(tongjiy.Split("|"c))
                 File.WriteAllText(String.Format(LookupString(3336), AppContext.AppOptions.AppPath), tongjiy, Encoding.Default)
             End If
             _blankCount = 0
@@ -98,11 +98,11 @@ Partial Public Class Form1
         Me.Label1.Text = s
     End Sub
 
-    Private Sub HandleExportClick(ByVal e As Object, ByVal g As System.EventArgs)
+    Private Sub HandleExportClick(ByVal e As Object, ByVal g As System.EventArgs) Handles 导出ToolStripMenuItem.Click
         outports()
     End Sub
 
-    Private Sub HandleImportClick2(ByVal e As Object, ByVal g As System.EventArgs) Handles btimport.Click
+    Private Sub HandleImportClick2(ByVal e As Object, ByVal g As System.EventArgs) Handles btimport.Click, 导入ToolStripMenuItem.Click
         importsData()
     End Sub
 
@@ -124,11 +124,11 @@ Partial Public Class Form1
         saveData()
     End Sub
 
-    Private Sub HandleDeleteClick(ByVal e As Object, ByVal g As System.EventArgs)
+    Private Sub HandleDeleteClick(ByVal e As Object, ByVal g As System.EventArgs) Handles btdel.Click, 删除ToolStripMenuItem.Click
         delData()
     End Sub
 
-    Private Sub HandleResize(ByVal e As Object, ByVal g As System.EventArgs)
+    Private Sub HandleResize(ByVal e As Object, ByVal g As System.EventArgs) Handles RadioButton1.Click
         ' Mode 0 uses the working area and mirrors it into the size boxes.
         AppContext.AppOptions.FullScreenMode = 0
         AppContext.AppOptions.IsCustomSize = False
@@ -139,7 +139,7 @@ Partial Public Class Form1
         TextBox2.Text = CStr(SystemInformation.WorkingArea.Height)
     End Sub
 
-    Private Sub RestoreWindowSize(ByVal e As Object, ByVal g As System.EventArgs)
+    Private Sub RestoreWindowSize(ByVal e As Object, ByVal g As System.EventArgs) Handles RadioButton2.Click
         ' Mode 1 uses the full primary monitor size; the size boxes are left unchanged.
         AppContext.AppOptions.FullScreenMode = 1
         AppContext.AppOptions.IsCustomSize = False

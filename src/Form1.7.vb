@@ -33,7 +33,7 @@ Partial Public Class Form1
 
         End Try
         Try
-            Dim serverip As String() = row.Cells("内网IP").Value.ToString.Split(":"c)
+            Dim serverip As String() = row.Cells(LookupString(3706)).Value.ToString.Split(":"c)
             Dim port As Integer = 3389
             Dim portSingle As Boolean = serverip.Length = 2 'IP上面有端口
             If portSingle = True Then
@@ -44,15 +44,15 @@ Partial Public Class Form1
             If AppContext.AppOptions.EmbedInTabs Then
                 ' The key includes the account, so the same host and port under a different
                 ' account counts as a separate session.
-                Dim key As String = String.Format("{0}:{1}:{2}", serverip(0), port, row.Cells("管理帐号").Value)
+                Dim key As String = String.Format("{0}:{1}:{2}", serverip(0), port, row.Cells(LookupString(3726)).Value)
                 ' True means no session is recorded yet for this key.
                 Dim IsExistServer As Boolean = Not AppContext.AppOptions.OpenSessions.ContainsKey(key)
                 If IsExistServer = True Then
                     Dim tabkey As String = ""
                     ' This tab name must match the name rebuilt in the Else branch below, or the
                     ' existing tab is never found.
-                    If row.Cells("名称").Value <> "" Then
-                        tabkey = row.Cells("名称").Value + "." + serverip(0)
+                    If row.Cells(LookupString(3692)).Value <> "" Then
+                        tabkey = row.Cells(LookupString(3692)).Value + "." + serverip(0)
                     Else
                         tabkey = serverip(0) & ":" & port.ToString
                     End If
@@ -76,7 +76,7 @@ Partial Public Class Form1
                         AppContext.AppOptions.OpenTabs.Add(newdMainTabPage.Handle, ocrdp.rdp)
                     End If
                     ocrdp.IsCheck = IsCheck
-                    ocrdp.Connect(serverip(0), CStr(port), CStr(row.Cells("管理帐号").Value), CStr(row.Cells("管理密码").Value), row)
+                    ocrdp.Connect(serverip(0), CStr(port), CStr(row.Cells(LookupString(3726)).Value), CStr(row.Cells(LookupString(3740)).Value), row)
                     labelrdp.DesiredTop = 0
                     labelrdp.DesiredLeft = 0
                     labelrdp.DesiredWidth = Integer.Parse(TextBox1.Text)
@@ -88,8 +88,8 @@ Partial Public Class Form1
                     '遍历所有已经打开的tab
                     For Each Found As TabPage In labelrdp.TabControl1.TabPages
                         Dim ocrdptab As String = ""
-                        If row.Cells("名称").Value <> "" Then
-                            ocrdptab = row.Cells("名称").Value + "." + serverip(0)
+                        If row.Cells(LookupString(3692)).Value <> "" Then
+                            ocrdptab = row.Cells(LookupString(3692)).Value + "." + serverip(0)
                         Else
                             ocrdptab = serverip(0) & ":" & port.ToString
                         End If
@@ -101,7 +101,7 @@ Partial Public Class Form1
                 End If
             Else
                 Dim cr As RemoteDesktopxp = Nothing
-                Dim key As String = String.Format("{0}:{1}:{2}", serverip(0), port, row.Cells("管理帐号").Value)
+                Dim key As String = String.Format("{0}:{1}:{2}", serverip(0), port, row.Cells(LookupString(3726)).Value)
                 Dim IsNewSession As Boolean = Not AppContext.AppOptions.OpenSessions.ContainsKey(key)
                 If IsNewSession = True Then
                     cr = New RemoteDesktopxp
@@ -109,8 +109,8 @@ Partial Public Class Form1
                     cr.Mstscport = port
                     cr.plk = TextBox1.Text
                     cr.plg = TextBox2.Text
-                    cr.UserName = row.Cells("管理帐号").Value
-                    cr.Password = row.Cells("管理密码").Value
+                    cr.UserName = row.Cells(LookupString(3726)).Value
+                    cr.Password = row.Cells(LookupString(3740)).Value
                     cr.row = row
                     cr.IsCheck = IsCheck
                     cr.Show()

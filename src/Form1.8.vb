@@ -16,7 +16,7 @@ Partial Public Class Form1
     ''' visible row's check is inverted. The flag flips after each call, so calls alternate between
     ''' the two modes.
     ''' </summary>
-    Public Sub SelectAllOrRe()
+    Public Sub SelectAllOrRe() Handles Button8.Click
         Dim flag As Boolean = _isImporting
         If flag Then
             For Each r As DataGridViewRow In RemoteDataGrid.Rows
@@ -36,35 +36,35 @@ Partial Public Class Form1
         _isImporting = Not _isImporting
     End Sub
 
-    Private Sub ActivateAndRefresh(sender As Object, e As EventArgs)
+    Private Sub ActivateAndRefresh(sender As Object, e As EventArgs) Handles 显示ToolStripMenuItem.Click
         Show()
         Activate()
     End Sub
 
-    Private Sub HandleFormLoad(sender As Object, e As EventArgs)
+    Private Sub HandleFormLoad(sender As Object, e As EventArgs) Handles ExitToolStripMenuItem.Click, Button1.Click
         Close()
     End Sub
 
-    Private Sub HandleImportClick(sender As Object, e As EventArgs)
+    Private Sub HandleImportClick(sender As Object, e As EventArgs) Handles ToolStripMenuItem1.Click
         importsData()
     End Sub
 
-    Private Sub HandleExportClick2(sender As Object, e As EventArgs)
+    Private Sub HandleExportClick2(sender As Object, e As EventArgs) Handles ToolStripMenuItem2.Click
         outports()
     End Sub
 
-    Private Sub HandleDeleteClick2(sender As Object, e As EventArgs)
+    Private Sub HandleDeleteClick2(sender As Object, e As EventArgs) Handles ToolStripMenuItem3.Click
         delData()
     End Sub
 
-    Private Sub HandleOpenSelectClick(sender As Object, e As EventArgs)
+    Private Sub HandleOpenSelectClick(sender As Object, e As EventArgs) Handles ToolStripMenuItem4.Click, openAll.Click, 打开ToolStripMenuItem.Click
         ' Reset on every click so a value set by another action does not carry into
         ' OpenSelectData.
         AppContext.AppOptions.OpenAllFlag = False
         OpenSelectData()
     End Sub
 
-    Private Sub HandleCellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub HandleCellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
         Try
             ' Skips the header row (-1) and column 0, the checkbox column.
             Dim flag As Boolean = e.RowIndex > -1 AndAlso e.ColumnIndex > 0
@@ -81,7 +81,7 @@ Partial Public Class Form1
                         Form2.ComboBox1.Text = RemoteDataGrid.Rows(e.RowIndex).Cells(LookupString(3674)).Value.ToString()
                         Form2.TextBox1.Text = RemoteDataGrid.Rows(e.RowIndex).Cells(LookupString(3682)).Value.ToString()
                         Form2.TextBox2.Text = RemoteDataGrid.Rows(e.RowIndex).Cells(LookupString(3692)).Value.ToString()
-                        Form2.TextBox3.Text = RemoteDataGrid.Rows(e.RowIndex).Cells(LookupString(12642)).Value.ToString()
+                        Form2.TextBox3.Text = RemoteDataGrid.Rows(e.RowIndex).Cells(LookupString(3706)).Value.ToString()
                         Form2.TextBox4.Text = RemoteDataGrid.Rows(e.RowIndex).Cells(LookupString(3726)).Value.ToString()
                         Form2.TextBox5.Text = RemoteDataGrid.Rows(e.RowIndex).Cells(LookupString(3740)).Value.ToString()
                     Catch ex As Exception

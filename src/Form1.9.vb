@@ -3,13 +3,13 @@ Partial Public Class Form1
 
 #Region "按钮操作-打开远程桌面"
 
-    Private Sub OpenRemoteDesktopOnCellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub OpenRemoteDesktopOnCellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         Try
             AppContext.AppOptions.IsHidden = False
             If e.RowIndex > -1 Then
                 Dim ex As Boolean = False
-                ' A click in the "密码" column only toggles that cell and opens nothing.
-                If e.ColumnIndex > -1 AndAlso RemoteDataGrid.Columns(e.ColumnIndex).HeaderText = "密码" Then
+                ' A click in the tick column only toggles that cell and opens nothing.
+                If e.ColumnIndex > -1 AndAlso RemoteDataGrid.Columns(e.ColumnIndex).HeaderText = LookupString(3642) Then
                     ex = True
                 End If
                 If ex = False Then
@@ -28,12 +28,12 @@ Partial Public Class Form1
 
 #End Region
 
-    Private Sub OnFormLoad2(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnFormLoad2(ByVal sender As Object, ByVal e As System.EventArgs) Handles NotifyIcon1.DoubleClick
         Me.Show()
         Me.Activate()
     End Sub
 
-    Private Sub OnFormResize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnFormResize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' Minimizing is undone at once, so the form stays visible.
         If Me.WindowState = FormWindowState.Minimized Then
             Me.WindowState = FormWindowState.Normal
@@ -45,15 +45,15 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnStartupCheckChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnStartupCheckChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
         AppContext.AppOptions.RunAtStartup = hotkeyCheck.Checked
     End Sub
 
-    Private Sub OnHelpClicked(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnHelpClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label9.Click
         Process.Start(CStr(Globals.GlobalState.HelpUrl))
     End Sub
 
-    Private Sub ApplyHotKey(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ApplyHotKey(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbKeys.SelectionChangeCommitted
         Dim key As Integer
         Dim boolRes As Boolean
         Dim varr As String = CType(txtkey.SelectedValue, String)
@@ -81,7 +81,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub ParseIntervalInput(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ParseIntervalInput(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbnum.TextChanged
         Dim tempint As Integer = 0
         If String.IsNullOrEmpty(txtConnTimeMax.Text) Then
             _selectedIndex = 0
@@ -93,7 +93,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub UpdateTimerInterval(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub UpdateTimerInterval(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckButton.Click
         ' The cap keeps the interval in Int32 range: 35791 * 60000 = 2,147,460,000 fits, while
         ' 35792 minutes would overflow the millisecond value.
         If _selectedIndex > 35791 Then
@@ -111,12 +111,12 @@ Partial Public Class Form1
     End Sub
 
 #Region "远程桌面"
-    Private Sub OnOpenSelectData(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnOpenSelectData(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         AppContext.AppOptions.IsHidden = False
         OpenSelectData(True)
     End Sub
 
-    Private Sub OnCheckRemoteDesktopClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnCheckRemoteDesktopClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click, TCheck.Tick
         AppContext.AppOptions.IsHidden = False
         CheckRemoteDesktop()
     End Sub
@@ -124,7 +124,7 @@ Partial Public Class Form1
     Public Sub CheckRemoteDesktop()
         Dim xpCheck As Boolean = False
         For Each row As DataGridViewRow In Me.RemoteDataGrid.Rows
-            If CBool(row.Cells.Item("密码").Value) = True Then
+            If CBool(row.Cells.Item(LookupString(3642)).Value) = True Then
                 xpCheck = True
                 If GetMstscConnectCount() < 6 Then
                     OpenRemoteDesktopxp(row, False)
@@ -152,7 +152,7 @@ Partial Public Class Form1
     Private Sub OnDocumentCompleted(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs)
     End Sub
 
-    Private Sub OnCellEndEditSaveData(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub OnCellEndEditSaveData(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellEndEdit
         Try
             ' Saves only for columns after index 8; the count is reset after every edit, so it
             ' skips at most one save.

@@ -152,7 +152,7 @@ Partial Public Class labelrdp
     ''' This runs the handler on the UI thread and blocks until it finishes. A Nothing handler and
     ''' any exception are ignored.
     ''' </summary>
-    Public Sub SafeInvoke(ByVal handler As UpdateDownloader.InvokeHandler)
+    Public Sub SafeInvoke(ByVal handler As Form1.InvokeHandler)
         Try
             If handler Is Nothing Then Exit Sub
             If Me.InvokeRequired Then
