@@ -17,6 +17,7 @@ Public Module Ui
     ''' <summary>Called with each modal dialog that opens; the default answers message boxes OK.</summary>
     Public OnDialog As Action(Of Form)
     Public MessageBoxes As Integer
+    Private ReadOnly Answered As New HashSet(Of Form)
     Public Folder As String
 
     Private Function StartThread() As Thread
@@ -76,9 +77,13 @@ Public Module Ui
     End Function
 
     Private Sub Closer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Closer.Tick
-        For Each dialog As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList()
+        ' Answered later from the message queue, so a dialog that opens another is answered too.
+        For Each dialog As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso Answered.Add(f)).ToList()
             If dialog.GetType().Name.Contains("MessageBox") Then MessageBoxes += 1
-            OnDialog(dialog)
+            dialog.BeginInvoke(Sub()
+                                   OnDialog(dialog)
+                                   Answered.Remove(dialog)
+                               End Sub)
         Next
     End Sub
 
