@@ -62,7 +62,6 @@ Partial Public Class labelrdp
                 p6 = New Point(rect.X + rect.Width - 3, rect.Y + 3)
                 e.Graphics.DrawLine(pen, p5, p6)
                 e.Graphics.BeginContainer()
-                e.Graphics.Dispose()
             End If
         Catch ex As Exception
         End Try
