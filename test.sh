@@ -8,4 +8,4 @@ if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! command
 fi
 dotnet build tests/RemoteDesktop.Tests -nologo -v q -clp:ErrorsOnly
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
-MONO_IOMAP=all timeout 900 xvfb-run -a -s "-screen 0 1400x900x24" mono "$runner" tests/RemoteDesktop.Tests/bin/Debug/RemoteDesktop.Tests.dll -parallel none
+MONO_IOMAP=all timeout 900 xvfb-run -a -s "-screen 0 1400x900x24" mono "$runner" tests/RemoteDesktop.Tests/bin/Debug/RemoteDesktop.Tests.dll -parallel none -noshadow

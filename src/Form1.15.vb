@@ -58,7 +58,7 @@ Partial Public Class Form1
             DataGridView1.Columns.Add(column)
         Next
         AppContext.AppOptions.AppPath = Application.StartupPath
-        AppContext.AppOptions.Version = Application.ProductVersion
+        AppContext.AppOptions.Version = GetType(Form1).Assembly.GetName().Version.ToString()
         Me.Text = LookupString(12692) & AppContext.AppOptions.Version
         CheckBox2.Checked = IniFile.ReadValue(LookupString(3496), LookupString(13318)) = "True"
         OptionCheckBox.Checked = IniFile.ReadValue(LookupString(3496), LookupString(13330)) = "True"
