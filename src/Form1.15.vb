@@ -185,6 +185,13 @@ Partial Public Class Form1
         Next
     End Sub
 
+    ' A new row starts unticked (False), so the code's Not toggles a Boolean that the tick column shows.
+    Private Sub UntickNewRows(ByVal sender As Object, ByVal e As DataGridViewRowsAddedEventArgs) Handles DataGridView1.RowsAdded
+        For i As Integer = e.RowIndex To e.RowIndex + e.RowCount - 1
+            DataGridView1.Rows(i).Cells(0).Value = False
+        Next
+    End Sub
+
     Private Sub RadioButton4_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton4.CheckedChanged
         AppContext.AppOptions.OpenInTabs = RadioButton4.Checked
     End Sub

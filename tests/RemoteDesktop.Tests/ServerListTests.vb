@@ -89,7 +89,8 @@ Public Class ServerListTests
         Run(Sub()
                 Dim form = Start()
                 form.AddLine(ThreeRows)
-                Raise(form.DataGridView1, "OnCellContentClick", New DataGridViewCellEventArgs(4, 0))
+                Raise(form.DataGridView1, "OnCellContentClick", New DataGridViewCellEventArgs(0, 0))
+                Assert.Equal(CObj(True), form.DataGridView1.Rows(0).Cells(0).FormattedValue)
                 form.ComboBox1.Text = "web"
                 form.Button2.PerformClick()
                 Assert.Equal({True, True, False}, form.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Visible))
