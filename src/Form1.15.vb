@@ -2,7 +2,6 @@ Imports System.IO
 Imports NPOI.SS.UserModel
 Imports NPOI.HSSF.UserModel
 Imports NPOI.XSSF.UserModel
-Imports jdcs
 
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
