@@ -21,7 +21,6 @@ Public Class rdpaxp
 
     Protected Sub New(ByVal client As AxMsRdpClientNotSafeForScripting)
         rdp = client
-        rdp.Dock = DockStyle.Fill
     End Sub
 
     Public Sub Connect(ByVal server As String, ByVal port As String, ByVal user As String, ByVal password As String, ByVal row As DataGridViewRow)
@@ -121,6 +120,7 @@ Public Class RemoteDesktopxp
 
     Protected Sub New(ByVal session As rdpaxp)
         Me.Session = session
+        session.rdp.Dock = DockStyle.Fill
         Controls.Add(session.rdp)
     End Sub
 
