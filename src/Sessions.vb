@@ -9,7 +9,7 @@ Imports AxMSTSCLib
 ''' </summary>
 Public Class rdpaxp
     Public WithEvents rdp As AxMsRdpClientNotSafeForScripting
-    Public WithEvents TabPages As TabPage
+    Private WithEvents Page As TabPage
     Public IsCheck As Boolean
     Private SessionKey As String
     Private Row As DataGridViewRow
@@ -18,6 +18,19 @@ Public Class rdpaxp
     Public Sub New()
         Me.New(New AxMsRdpClientNotSafeForScripting())
     End Sub
+
+    ' The tab this session shows in. Its caller reads the page's Handle before labelrdp is shown;
+    ' under Mono a page whose window is made before its tab control's is never drawn, so the tab
+    ' control's window is made first.
+    Public Property TabPages As TabPage
+        Get
+            Return Page
+        End Get
+        Set(ByVal value As TabPage)
+            If value.Parent IsNot Nothing Then value.Parent.Handle.ToString()
+            Page = value
+        End Set
+    End Property
 
     Protected Sub New(ByVal client As AxMsRdpClientNotSafeForScripting)
         rdp = client
@@ -52,8 +65,8 @@ Public Class rdpaxp
         If IsCheck Then Finish() Else EndSession()
     End Sub
 
-    Private Sub TabPages_ParentChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TabPages.ParentChanged
-        If TabPages.Parent Is Nothing Then EndSession()
+    Private Sub Page_ParentChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Page.ParentChanged
+        If Page.Parent Is Nothing Then EndSession()
     End Sub
 
     ''' <summary>
@@ -72,10 +85,10 @@ Public Class rdpaxp
     ' A check closes its tab or its window.
     Private Sub Finish()
         EndSession()
-        If TabPages Is Nothing Then
+        If Page Is Nothing Then
             rdp.FindForm().Close()
-        ElseIf TabPages.Parent IsNot Nothing Then
-            CType(TabPages.Parent, TabControl).TabPages.Remove(TabPages)
+        ElseIf Page.Parent IsNot Nothing Then
+            CType(Page.Parent, TabControl).TabPages.Remove(Page)
         End If
     End Sub
 End Class
