@@ -10,6 +10,7 @@ Imports AxMSTSCLib
 Public Class rdpaxp
     Public WithEvents rdp As AxMsRdpClientNotSafeForScripting
     Private WithEvents Page As TabPage
+    Private Tabs As TabControl
     Public IsCheck As Boolean
     Private SessionKey As String
     Private Row As DataGridViewRow
@@ -27,7 +28,8 @@ Public Class rdpaxp
             Return Page
         End Get
         Set(ByVal value As TabPage)
-            If value.Parent IsNot Nothing Then value.Parent.Handle.ToString()
+            Tabs = TryCast(value.Parent, TabControl)
+            If Tabs IsNot Nothing Then Tabs.Handle.ToString()
             Page = value
         End Set
     End Property
@@ -66,7 +68,10 @@ Public Class rdpaxp
     End Sub
 
     Private Sub Page_ParentChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Page.ParentChanged
-        If Page.Parent Is Nothing Then EndSession()
+        If Page.Parent IsNot Nothing Then Return
+        EndSession()
+        ' Mono leaves the tab selected after a removal hidden: show it.
+        If Tabs IsNot Nothing AndAlso Tabs.IsHandleCreated Then Tabs.BeginInvoke(Sub() If Tabs.SelectedTab IsNot Nothing Then Tabs.SelectedTab.Show())
     End Sub
 
     ''' <summary>
