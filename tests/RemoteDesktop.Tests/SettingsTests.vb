@@ -93,6 +93,20 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub HelpRunsWhatTheSettingNames()
+        Run(Sub()
+                Dim form = Start()
+                Dim script As String = IO.Path.Combine(Folder, "help.sh")
+                Dim ran As String = IO.Path.Combine(Folder, "help-ran")
+                IO.File.WriteAllText(script, "#!/bin/sh" & vbLf & "touch '" & ran & "'" & vbLf)
+                Process.Start("chmod", "+x " & script).WaitForExit()
+                jdcs.IniFile.WriteValue(LookupString(3496), "HelpUrl", script)
+                Raise(form.Label9, "OnClick", EventArgs.Empty)
+                Assert.True(WaitFor(Function() IO.File.Exists(ran)))
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub TheVersionCheckTellsNewerEqualOrUnreachable()
         Dim free As Sockets.TcpListener = Listen()
         Dim url As String = "http://127.0.0.1:" & Port(free) & "/"
