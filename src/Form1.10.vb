@@ -19,11 +19,10 @@ Partial Public Class Form1
                     If isSeparatorColumn Then
                         sb.Append(CStr(LookupString(928)))
                     Else
-                        ' If a cell's value is Nothing, ToString throws, so neither the value
-                        ' nor its separator is added. That column is dropped and later fields
-                        ' move left by one.
+                        ' An empty cell (Nothing) gives an empty field with its separator, so
+                        ' later fields keep their places.
                         Try
-                            sb.Append(Replace(row.Cells(columnIndex).Value.ToString(), LookupString(3466), ""))
+                            sb.Append(Replace(Convert.ToString(row.Cells(columnIndex).Value), LookupString(3466), ""))
                             sb.Append(CStr(LookupString(928)))
                         Catch ex As Exception
                         End Try
@@ -131,7 +130,7 @@ Partial Public Class Form1
                         sb.Append(LookupString(928))
                     Else
                         Try
-                            sb.Append(Replace(row.Cells(exportColumnCount).Value.ToString(), LookupString(3466), ""))
+                            sb.Append(Replace(Convert.ToString(row.Cells(exportColumnCount).Value), LookupString(3466), ""))
                             sb.Append(LookupString(928))
                         Catch ex As Exception
                         End Try

@@ -142,6 +142,7 @@ Partial Public Class Form1
         Dim sr As StreamReader
         sr = New StreamReader(FileName, System.Text.Encoding.Default)
         st = sr.ReadToEnd
+        sr.Close()
         ReadTextFile = st
     End Function
 

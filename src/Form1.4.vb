@@ -26,17 +26,17 @@ Partial Public Class Form1
                     d.Append(",")
                     If DataGridView1.Columns(cnt).Name.Contains(LookupString(3674)) Then
                         '新增默认值
-                        flagTff = tongff.ContainsKey(CStr(dv.Cells(cnt).Value))
+                        flagTff = tongff.ContainsKey(Convert.ToString(dv.Cells(cnt).Value))
                         ' tongff is a seen-set, so each category value enters tongjiy only once,
                         ' in first-seen order.
                         If Not flagTff Then
                             flagTjy = tongjiy = ""
                             If flagTjy Then
-                                tongjiy = dv.Cells(cnt).Value
+                                tongjiy = Convert.ToString(dv.Cells(cnt).Value)
                             Else
                                 tongjiy = tongjiy + "|" + dv.Cells(cnt).Value
                             End If
-                            tongff.Add(CStr(dv.Cells(cnt).Value), CStr(dv.Cells(cnt).Value))
+                            tongff.Add(Convert.ToString(dv.Cells(cnt).Value), CStr(dv.Cells(cnt).Value))
                         End If
                     End If
                 Next
@@ -55,6 +55,7 @@ Partial Public Class Form1
             _blankCount = 0
         Catch ex As Exception
             '保存失败!
+            errMsg(ex.Message)
         End Try
         ' Outside the Try, so the totals refresh even when saving fails.
         ttdd()
@@ -64,9 +65,9 @@ Partial Public Class Form1
         tongji.Clear()
         For jy As Integer = 0 To Me.DataGridView1.Rows.Count - 1
             Try
-                ' Removing "-" and "'" merges keys, e.g. "A-B" and "AB" count together. A row
-                ' whose cell value is Nothing throws here and is left out of the totals.
-                Dim key As String = Me.DataGridView1.Rows(jy).Cells(2).Value.ToString().Replace("-", "").Replace("'", "")
+                ' Removing "-" and "'" merges keys, e.g. "A-B" and "AB" count together. An empty
+                ' cell (Nothing) counts as an empty key.
+                Dim key As String = Convert.ToString(Me.DataGridView1.Rows(jy).Cells(2).Value).Replace("-", "").Replace("'", "")
                 Dim flag As Boolean
                 Dim flagT As Boolean
                 flagT = key <> ""

@@ -58,8 +58,8 @@ Partial Public Class Form1
                     Application.DoEvents()
                     ' Major versions below 6 take the separate xp launch path.
                     If Environment.OSVersion.Version.Major < 6 Then
-                        ' Text that isn't a number makes CInt throw. The empty Catch then ends the
-                        ' loop silently, leaving later rows unopened.
+                        ' Text that isn't a number makes CInt throw. The Catch then says why and
+                        ' ends the loop, leaving later rows unopened.
                         OpenRemoteDesktopxp(row, IsCheck, CInt(Me.TextBox1.Text), CInt(Me.TextBox2.Text))
                     Else
                         OpenRemoteDesktop(row, IsCheck, CInt(Me.TextBox1.Text), CInt(Me.TextBox2.Text))
@@ -67,6 +67,7 @@ Partial Public Class Form1
                 End If
             Next
         Catch ex As Exception
+            errMsg(ex.Message)
         End Try
     End Sub
 

@@ -11,7 +11,7 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Opens a row's server in the tabbed viewer or in its own window. Any exception ends the call
-    ''' without a message.
+    ''' with its message.
     ''' </summary>
     Public Sub OpenRemoteDesktop(ByVal row As DataGridViewRow, ByVal IsCheck As Boolean)
 
@@ -135,6 +135,7 @@ Partial Public Class Form1
             End If
 
         Catch ex As Exception
+            errMsg(ex.Message)
         End Try
 
     End Sub

@@ -117,7 +117,7 @@ Partial Public Class Form1
                 End If
             End If
         Catch ex As Exception
-
+            errMsg(ex.Message)
         End Try
     End Sub
 

@@ -17,7 +17,6 @@ Partial Public Class labelrdp
         Height = DesiredHeight
         ' DrawItem is raised only in OwnerDrawFixed mode.
         Me.TabControl1.DrawMode = TabDrawMode.OwnerDrawFixed
-        AddHandler Me.TabControl1.DrawItem, AddressOf OnDrawItem
     End Sub
 
     Private Sub OnDrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles TabControl1.DrawItem
@@ -31,6 +30,7 @@ Partial Public Class labelrdp
             ' e.Index can be past the last page, for example just after a removal.
             bln = Me.TabControl1.TabPages.Count > e.Index
             If bln Then
+                Dim container As System.Drawing.Drawing2D.GraphicsContainer = e.Graphics.BeginContainer()
                 rect = Me.TabControl1.GetTabRect(e.Index)
                 rect.Y = 4
                 Dim selected As Boolean
@@ -61,8 +61,12 @@ Partial Public Class labelrdp
                 p5 = New Point(rect.X + 3, rect.Y + rect.Height - 3)
                 p6 = New Point(rect.X + rect.Width - 3, rect.Y + 3)
                 e.Graphics.DrawLine(pen, p5, p6)
-                e.Graphics.BeginContainer()
+                e.Graphics.EndContainer(container)
+                pen.Dispose()
+                brush.Dispose()
+                If selected Then font2.Dispose() Else textBrush.Dispose()
             End If
+            font.Dispose()
         Catch ex As Exception
         End Try
     End Sub

@@ -111,15 +111,21 @@ Public Class ServerListTests
                 form.AddLine(ThreeRows)
                 form.CopyLineToolStripMenuItem.PerformClick()
                 Assert.Equal(1, MessageBoxes)
+                ' Empty (Nothing) category cells keep their fields: the copies line up, the list saves.
+                form.DataGridView1.Rows(1).Cells(2).Value = Nothing
+                form.DataGridView1.Rows(2).Cells(2).Value = Nothing
                 Raise(form.DataGridView1, "OnCellContentClick", New DataGridViewCellEventArgs(4, 1))
                 form.CopyLineToolStripMenuItem.PerformClick()
                 Dim text As String = Clipboard.GetText()
-                Assert.Contains("beta", text)
+                Assert.StartsWith(String.Join("00000928", {"", "", "beta", "10.0.0.2", "admin", "pw", "", ""}) & "00000934", text)
                 Assert.DoesNotContain("alpha", text)
                 Dim rect As Rectangle = form.DataGridView1.GetCellDisplayRectangle(4, 2, False)
                 Raise(form.DataGridView1, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, rect.X + 2, rect.Y + 2, 0))
                 form.复制此行ToolStripMenuItem.PerformClick()
-                Assert.Contains("gamma", Clipboard.GetText())
+                Assert.StartsWith("00000928" & String.Join("00000928", {"", "", "gamma", "10.0.0.3", "root", "pw", "", ""}) & "00000934", Clipboard.GetText())
+                form.saveData()
+                Assert.Equal(3, MessageBoxes)
+                Assert.Contains("行业苦力00012464200012450", form.Label1.Text)
             End Sub)
     End Sub
 
@@ -150,6 +156,11 @@ Public Class ServerListTests
                 Assert.Equal(3, form.DataGridView1.Rows.Count)
                 Assert.Equal("2030-01-01", Cell(form, 0, 9))
                 Assert.Equal("beta", Cell(form, 1, 4))
+                ' A list that cannot be written is said, not dropped.
+                File.Delete("00001314")
+                Directory.CreateDirectory("00001314")
+                Raise(form.DataGridView1, "OnCellEndEdit", New DataGridViewCellEventArgs(9, 0))
+                Assert.Equal(1, MessageBoxes)
             End Sub)
     End Sub
 
