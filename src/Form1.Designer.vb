@@ -13,6 +13,28 @@ Partial Public Class Form1
     Friend WithEvents CheckButton As System.Windows.Forms.Button
     Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents _showMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _exitMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _splitter As System.Windows.Forms.Splitter
+    Friend WithEvents Ptop As System.Windows.Forms.Panel
+    Friend WithEvents _keysComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents _numberTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents _checkTimer As System.Windows.Forms.Timer
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents 复制此行ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConnectCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents OptionCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents RemoteDataGrid As System.Windows.Forms.DataGridView
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox2 As System.Windows.Forms.ComboBox
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Button10 As System.Windows.Forms.Button
+    Friend WithEvents RadioButton4 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label13 As System.Windows.Forms.Label
 #End Region
 
     <System.Diagnostics.DebuggerStepThrough()>
