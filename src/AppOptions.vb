@@ -44,63 +44,20 @@ Namespace Global.AppContext
 
         ' Sessions open as tabs of labelrdp, else each in its own window.
         Public OpenInTabs As Boolean
-        Public Property EmbedInTabs As Boolean
-            Get
-                Return OpenInTabs
-            End Get
-            Set(ByVal value As Boolean)
-                OpenInTabs = value
-            End Set
-        End Property
 
         ' Tab page handle to that tab's client control.
         Public ReadOnly XpCollection As New Dictionary(Of IntPtr, Object)
-        Public ReadOnly TabClients As Dictionary(Of IntPtr, Object) = XpCollection
-        Public ReadOnly OpenTabs As Dictionary(Of IntPtr, Object) = XpCollection
 
         ' The program's folder.
         Public AppPath As String
-        Public Property myVersion As String
-            Get
-                Return AppPath
-            End Get
-            Set(ByVal value As String)
-                AppPath = value
-            End Set
-        End Property
 
         ' Keys (address & account) of the rows loaded.
         Public ReadOnly CachePool As New HashSet(Of String)
-        Public ReadOnly Entries As HashSet(Of String) = CachePool
 
         ' Session size mode and size.
         Public ScreenMode As Integer
         Public DesktopWidth As Integer
         Public DesktopHeight As Integer
-        Public Property FullScreenMode As Integer
-            Get
-                Return ScreenMode
-            End Get
-            Set(ByVal value As Integer)
-                ScreenMode = value
-            End Set
-        End Property
-        Public Property ScreenWidth As Integer
-            Get
-                Return DesktopWidth
-            End Get
-            Set(ByVal value As Integer)
-                DesktopWidth = value
-            End Set
-        End Property
-        Public Property ScreenHeight As Integer
-            Get
-                Return DesktopHeight
-            End Get
-            Set(ByVal value As Integer)
-                DesktopHeight = value
-            End Set
-        End Property
 
         ' Open sessions by "host:port:account".
         Public ReadOnly OpenSessions As New Dictionary(Of String, Object)

@@ -46,7 +46,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnStartupCheckChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
-        AppContext.AppOptions.RunAtStartup = hotkeyCheck.Checked
+        AppContext.AppOptions.RunAtStartup = CheckBox1.Checked
     End Sub
 
     Private Sub OnHelpClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label9.Click
@@ -56,7 +56,7 @@ Partial Public Class Form1
     Private Sub ApplyHotKey(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbKeys.SelectionChangeCommitted
         Dim key As Integer
         Dim boolRes As Boolean
-        Dim varr As String = CType(txtkey.SelectedValue, String)
+        Dim varr As String = CType(cbKeys.SelectedValue, String)
         key = 0
         If Not String.IsNullOrEmpty(varr) Then
             key = Asc(varr)
@@ -83,11 +83,11 @@ Partial Public Class Form1
 
     Private Sub ParseIntervalInput(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbnum.TextChanged
         Dim tempint As Integer = 0
-        If String.IsNullOrEmpty(txtConnTimeMax.Text) Then
+        If String.IsNullOrEmpty(tbnum.Text) Then
             _selectedIndex = 0
-        ElseIf Not Integer.TryParse(txtConnTimeMax.Text, tempint) Then
+        ElseIf Not Integer.TryParse(tbnum.Text, tempint) Then
             MsgBox("请输入合法的大于0的数字", MsgBoxStyle.OkOnly, Nothing)
-            txtConnTimeMax.Text = ""
+            tbnum.Text = ""
         Else
             _selectedIndex = tempint
         End If
@@ -103,10 +103,10 @@ Partial Public Class Form1
         ' Zero, negative or empty input turns the connection-time timer off instead of setting an
         ' interval.
         If _selectedIndex > 0 Then
-            Me.timer_tsconn.Interval = _selectedIndex * 60000
-            GetCheckTimer().Enabled = True
+            Me.TCheck.Interval = _selectedIndex * 60000
+            TCheck.Enabled = True
         Else
-            GetCheckTimer().Enabled = False
+            TCheck.Enabled = False
         End If
     End Sub
 

@@ -157,7 +157,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub LoadSavedHost(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
-        AppContext.AppOptions.ConnectChecked = ConnectCheckBox.Checked
+        AppContext.AppOptions.ConnectChecked = CheckBox2.Checked
     End Sub
 
     Private Sub LogConnectionInfo(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
@@ -166,11 +166,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ApplyCheckBoxOption(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptionCheckBox.CheckedChanged
-        AppContext.AppOptions.ImageOptionChecked = CHKFindImages.Checked
+        AppContext.AppOptions.ImageOptionChecked = OptionCheckBox.Checked
     End Sub
 
     Private Sub LogCheckboxValue(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptionCheckBox.CheckedChanged
-        IniFile.WriteValue(LookupString(3496), LookupString(13330), CHKFindImages.Checked.ToString)
+        IniFile.WriteValue(LookupString(3496), LookupString(13330), OptionCheckBox.Checked.ToString)
     End Sub
 
     Private Sub OnPreviewPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)

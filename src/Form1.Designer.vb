@@ -13,24 +13,16 @@ Partial Public Class Form1
     Friend WithEvents CheckButton As System.Windows.Forms.Button
     Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Timer2 As System.Windows.Forms.Timer
-    Friend WithEvents _showMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _exitMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _splitter As System.Windows.Forms.Splitter
     Friend WithEvents Ptop As System.Windows.Forms.Panel
-    Friend WithEvents _keysComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _numberTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _checkTimer As System.Windows.Forms.Timer
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
     Friend WithEvents Label10 As System.Windows.Forms.Label
     Friend WithEvents 复制此行ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ConnectCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents OptionCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents RemoteDataGrid As System.Windows.Forms.DataGridView
     Friend WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents ComboBox2 As System.Windows.Forms.ComboBox
-    Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents Button4 As System.Windows.Forms.Button
     Friend WithEvents Button10 As System.Windows.Forms.Button
     Friend WithEvents RadioButton4 As System.Windows.Forms.RadioButton
@@ -39,9 +31,9 @@ Partial Public Class Form1
 
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Me._components = New System.ComponentModel.Container()
+        Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Form1))
-        Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me._components)
+        Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.导入ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.导出ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.删除ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -94,16 +86,16 @@ Partial Public Class Form1
         Me.Button1 = New System.Windows.Forms.Button()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
-        Me.NotifyIcon1 = New System.Windows.Forms.NotifyIcon(Me._components)
-        Me.ContextMenuStrip2 = New System.Windows.Forms.ContextMenuStrip(Me._components)
+        Me.NotifyIcon1 = New System.Windows.Forms.NotifyIcon(Me.components)
+        Me.ContextMenuStrip2 = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem3 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem4 = New System.Windows.Forms.ToolStripMenuItem()
         Me.显示ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.Timer1 = New System.Windows.Forms.Timer(Me._components)
-        Me.Timer2 = New System.Windows.Forms.Timer(Me._components)
+        Me.TCheck = New System.Windows.Forms.Timer(Me.components)
+        Me.Timer2 = New System.Windows.Forms.Timer(Me.components)
         Me.Label13 = New System.Windows.Forms.Label()
         Me.ContextMenuStrip1.SuspendLayout()
         Me.SplitContainer1.Panel1.SuspendLayout()

@@ -13,8 +13,8 @@ Partial Public Class Form1
         AppContext.AppOptions.InitBar = True
         ' Stores the screen's working area (taskbar excluded), not the form's size, so every
         ' resize writes the same values until the screen layout changes.
-        AppContext.AppOptions.ScreenWidth = SystemInformation.WorkingArea.Width
-        AppContext.AppOptions.ScreenHeight = SystemInformation.WorkingArea.Height
+        AppContext.AppOptions.DesktopWidth = SystemInformation.WorkingArea.Width
+        AppContext.AppOptions.DesktopHeight = SystemInformation.WorkingArea.Height
 
         TextBox1.Text = CStr(SystemInformation.WorkingArea.Width)
 

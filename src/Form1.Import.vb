@@ -89,10 +89,10 @@ Partial Public Class Form1
                 Catch ex As Exception
                 End Try
 
-                If Not File.Exists(String.Format("{0}\backup\service_{1}.ini", AppContext.AppOptions.myVersion, Now.ToString("yyyyMMdd"))) And File.Exists(String.Format("{0}\service.ini", AppContext.AppOptions.myVersion)) Then
-                    Dim bakdir As String = String.Format("{0}\backup", AppContext.AppOptions.myVersion)
+                If Not File.Exists(String.Format("{0}\backup\service_{1}.ini", AppContext.AppOptions.AppPath, Now.ToString("yyyyMMdd"))) And File.Exists(String.Format("{0}\service.ini", AppContext.AppOptions.AppPath)) Then
+                    Dim bakdir As String = String.Format("{0}\backup", AppContext.AppOptions.AppPath)
                     Directory.CreateDirectory(bakdir)
-                    File.Copy(String.Format("{0}\service.ini", AppContext.AppOptions.myVersion), String.Format("{0}\backup\service_{1}.ini", AppContext.AppOptions.myVersion, Now.ToString("yyyyMMdd")))
+                    File.Copy(String.Format("{0}\service.ini", AppContext.AppOptions.AppPath), String.Format("{0}\backup\service_{1}.ini", AppContext.AppOptions.AppPath, Now.ToString("yyyyMMdd")))
                 End If
 
                 AppContext.AppOptions.LineCount = s.Length

@@ -6,40 +6,8 @@ Imports NPOI.XSSF.UserModel
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    ' Names the code uses for controls that are created under another name.
-    Private ReadOnly Property hotkeyCheck As CheckBox
-        Get
-            Return CheckBox1
-        End Get
-    End Property
-    Private ReadOnly Property CHKFindImages As CheckBox
-        Get
-            Return OptionCheckBox
-        End Get
-    End Property
-    Private ReadOnly Property txtkey As ComboBox
-        Get
-            Return cbKeys
-        End Get
-    End Property
-    Private ReadOnly Property txtConnTimeMax As TextBox
-        Get
-            Return tbnum
-        End Get
-    End Property
-    Private ReadOnly Property timer_tsconn As Timer
-        Get
-            Return TCheck
-        End Get
-    End Property
-    Private Function GetCheckTimer() As Timer
-        Return TCheck
-    End Function
-
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         RemoteDataGrid = DataGridView1
-        ConnectCheckBox = CheckBox2
-        TCheck = Timer1
         tongji = New Dictionary(Of String, Integer)
         tongff = New Dictionary(Of String, String)
         ' 0 tick, 1 edit link, 2 category, 3, 4 name, 5 address, 6 account, 7 password, 8 status, 9 expiry date.

@@ -85,12 +85,12 @@ Partial Public Class Form1
                     rdp1.TabPages = tabpage
 
                     ' The tab's handle is the key that later finds this tab's client.
-                    If Not AppContext.AppOptions.TabClients.ContainsKey(tabpage.Handle) Then
-                        AppContext.AppOptions.TabClients.Add(tabpage.Handle, rdp1.RdpClient)
+                    If Not AppContext.AppOptions.XpCollection.ContainsKey(tabpage.Handle) Then
+                        AppContext.AppOptions.XpCollection.Add(tabpage.Handle, rdp1.RdpClient)
                     End If
 
                     rdp1.IsCheck = IsCheck
-                    rdp1.ConnectTo(servers(0), CStr(p1), CStr(row.Cells(LookupString(3726)).Value), CStr(row.Cells(LookupString(3740)).Value), row)
+                    rdp1.Connect(servers(0), CStr(p1), CStr(row.Cells(LookupString(3726)).Value), CStr(row.Cells(LookupString(3740)).Value), row)
 
                     labelrdp.DesiredTop = 0
                     labelrdp.DesiredLeft = 0
@@ -121,14 +121,14 @@ Partial Public Class Form1
                 ' An already open session key opens nothing in window mode.
                 If Not AppContext.AppOptions.OpenSessions.ContainsKey(sessionKey) Then
                     Mstsc = New RemoteDesktop
-                    Mstsc.address = servers(0)
-                    Mstsc.port = p1
+                    Mstsc.Server = servers(0)
+                    Mstsc.Mstscport = p1
                     ' The separate window gets the entered size unchanged.
                     Mstsc.plk = CInt(TextBox1.Text)
                     Mstsc.plg = CInt(TextBox2.Text)
                     Mstsc.username = CStr(row.Cells(LookupString(3726)).Value)
                     Mstsc.password = CStr(row.Cells(LookupString(3740)).Value)
-                    Mstsc.rdp = row
+                    Mstsc.row = row
                     Mstsc.IsCheck = IsCheck
                     Mstsc.Show()
                 End If

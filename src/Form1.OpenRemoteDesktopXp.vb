@@ -41,7 +41,7 @@ Partial Public Class Form1
                     port = 3389
                 End If
             End If
-            If AppContext.AppOptions.EmbedInTabs Then
+            If AppContext.AppOptions.OpenInTabs Then
                 ' The key includes the account, so the same host and port under a different
                 ' account counts as a separate session.
                 Dim key As String = String.Format("{0}:{1}:{2}", serverip(0), port, row.Cells(LookupString(3726)).Value)
@@ -71,9 +71,9 @@ Partial Public Class Form1
                     ocrdp.TabPages = newdMainTabPage
                     ' Reading Handle forces the tab's window handle to be created before it is
                     ' used as the key.
-                    Dim IsExistTab As Boolean = Not AppContext.AppOptions.OpenTabs.ContainsKey(newdMainTabPage.Handle)
+                    Dim IsExistTab As Boolean = Not AppContext.AppOptions.XpCollection.ContainsKey(newdMainTabPage.Handle)
                     If IsExistTab = True Then
-                        AppContext.AppOptions.OpenTabs.Add(newdMainTabPage.Handle, ocrdp.rdp)
+                        AppContext.AppOptions.XpCollection.Add(newdMainTabPage.Handle, ocrdp.rdp)
                     End If
                     ocrdp.IsCheck = IsCheck
                     ocrdp.Connect(serverip(0), CStr(port), CStr(row.Cells(LookupString(3726)).Value), CStr(row.Cells(LookupString(3740)).Value), row)

@@ -69,7 +69,7 @@ Partial Public Class Form1
     Private Sub ResetState() Handles Button5.Click
         ' The grid and entries are emptied first so the reload starts from an empty list.
         RemoteDataGrid.Rows.Clear()
-        AppContext.AppOptions.Entries.Clear()
+        AppContext.AppOptions.CachePool.Clear()
         ReadFileAllText()
         baocunss = False
         Label5.Text = Resources.StringResources.GetString(15810)

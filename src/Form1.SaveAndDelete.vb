@@ -131,21 +131,21 @@ Partial Public Class Form1
 
     Private Sub HandleResize(ByVal e As Object, ByVal g As System.EventArgs) Handles RadioButton1.Click
         ' Mode 0 uses the working area and mirrors it into the size boxes.
-        AppContext.AppOptions.FullScreenMode = 0
+        AppContext.AppOptions.ScreenMode = 0
         AppContext.AppOptions.IsCustomSize = False
         AppContext.AppOptions.IsCustomSize = False
-        AppContext.AppOptions.ScreenWidth = SystemInformation.WorkingArea.Width
-        AppContext.AppOptions.ScreenHeight = SystemInformation.WorkingArea.Height
+        AppContext.AppOptions.DesktopWidth = SystemInformation.WorkingArea.Width
+        AppContext.AppOptions.DesktopHeight = SystemInformation.WorkingArea.Height
         TextBox1.Text = CStr(SystemInformation.WorkingArea.Width)
         TextBox2.Text = CStr(SystemInformation.WorkingArea.Height)
     End Sub
 
     Private Sub RestoreWindowSize(ByVal e As Object, ByVal g As System.EventArgs) Handles RadioButton2.Click
         ' Mode 1 uses the full primary monitor size; the size boxes are left unchanged.
-        AppContext.AppOptions.FullScreenMode = 1
+        AppContext.AppOptions.ScreenMode = 1
         AppContext.AppOptions.IsCustomSize = False
-        AppContext.AppOptions.ScreenWidth = SystemInformation.PrimaryMonitorSize.Width
-        AppContext.AppOptions.ScreenHeight = SystemInformation.PrimaryMonitorSize.Height
+        AppContext.AppOptions.DesktopWidth = SystemInformation.PrimaryMonitorSize.Width
+        AppContext.AppOptions.DesktopHeight = SystemInformation.PrimaryMonitorSize.Height
     End Sub
 
 End Class

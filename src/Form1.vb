@@ -35,7 +35,6 @@ Partial Public Class Form1
     Public tongji As Dictionary(Of String, Integer)
     Public tongff As Dictionary(Of String, String)
     Public UpdateApplied As Boolean
-    Private _components As IContainer
     Friend WithEvents SplitContainer1 As SplitContainer
     Friend WithEvents btdel As Button
     Friend WithEvents btimport As Button
@@ -57,7 +56,6 @@ Partial Public Class Form1
     Friend WithEvents ToolStripMenuItem3 As ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem4 As ToolStripMenuItem
     Friend WithEvents 显示ToolStripMenuItem As ToolStripMenuItem
-    Friend WithEvents 退出ToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents CheckBox1 As CheckBox
     Friend WithEvents Splitter1 As Splitter
     Friend WithEvents Button1 As Button
@@ -79,7 +77,6 @@ Partial Public Class Form1
     Friend WithEvents Label5 As Label
     Friend WithEvents Button7 As Button
     Friend WithEvents Button8 As Button
-    Friend WithEvents 复制单行ToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents Button9 As Button
     Friend WithEvents Label8 As Label
     Friend WithEvents Label7 As Label

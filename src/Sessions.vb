@@ -113,10 +113,6 @@ Public Class RdpConnection
             Return CType(rdp, AxMsRdpClient7NotSafeForScripting)
         End Get
     End Property
-
-    Public Sub ConnectTo(ByVal host As String, ByVal port As String, ByVal user As String, ByVal password As String, ByVal row As DataGridViewRow)
-        Connect(host, port, user, password, row)
-    End Sub
 End Class
 
 ''' <summary>
@@ -155,7 +151,7 @@ Public Class RemoteDesktopxp
 End Class
 
 ''' <summary>
-''' The same window through the newer client, under the names its caller uses.
+''' The same window through the newer client.
 ''' </summary>
 Public Class RemoteDesktop
     Inherits RemoteDesktopxp
@@ -164,30 +160,4 @@ Public Class RemoteDesktop
         MyBase.New(New RdpConnection())
     End Sub
 
-    Public Property address As String
-        Get
-            Return Server
-        End Get
-        Set(ByVal value As String)
-            Server = value
-        End Set
-    End Property
-
-    Public Property port As Integer
-        Get
-            Return Mstscport
-        End Get
-        Set(ByVal value As Integer)
-            Mstscport = value
-        End Set
-    End Property
-
-    Public Property rdp As DataGridViewRow
-        Get
-            Return row
-        End Get
-        Set(ByVal value As DataGridViewRow)
-            row = value
-        End Set
-    End Property
 End Class
