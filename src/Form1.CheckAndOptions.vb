@@ -3,7 +3,7 @@ Partial Public Class Form1
 
 #Region "按钮操作-打开远程桌面"
 
-    Private Sub OpenRemoteDesktopOnCellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+    Private Sub OpenRemoteDesktopOnCellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         Try
             AppContext.AppOptions.IsHidden = False
             If e.RowIndex > -1 Then
@@ -15,7 +15,7 @@ Partial Public Class Form1
                 If ex = False Then
                     ' Below six, rows open through OpenRemoteDesktopxp; at six or more, through
                     ' OpenRemoteDesktop.
-                    If GetMstscConnectCount() < 6 Then
+                    If GetMstscMajorVersion() < 6 Then
                         OpenRemoteDesktopxp(RemoteDataGrid.Rows(e.RowIndex), False)
                     Else
                         OpenRemoteDesktop(RemoteDataGrid.Rows(e.RowIndex), False)
@@ -28,7 +28,7 @@ Partial Public Class Form1
 
 #End Region
 
-    Private Sub OnFormLoad2(ByVal sender As Object, ByVal e As System.EventArgs) Handles NotifyIcon1.DoubleClick
+    Private Sub OnTrayDoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles NotifyIcon1.DoubleClick
         Me.Show()
         Me.Activate()
     End Sub
@@ -84,26 +84,26 @@ Partial Public Class Form1
     Private Sub ParseIntervalInput(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbnum.TextChanged
         Dim tempint As Integer = 0
         If String.IsNullOrEmpty(tbnum.Text) Then
-            _selectedIndex = 0
+            _checkIntervalMinutes = 0
         ElseIf Not Integer.TryParse(tbnum.Text, tempint) Then
             MsgBox("请输入合法的大于0的数字", MsgBoxStyle.OkOnly, Nothing)
             tbnum.Text = ""
         Else
-            _selectedIndex = tempint
+            _checkIntervalMinutes = tempint
         End If
     End Sub
 
     Private Sub UpdateTimerInterval(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckButton.Click
         ' The cap keeps the interval in Int32 range: 35791 * 60000 = 2,147,460,000 fits, while
         ' 35792 minutes would overflow the millisecond value.
-        If _selectedIndex > 35791 Then
-            _selectedIndex = 35791
+        If _checkIntervalMinutes > 35791 Then
+            _checkIntervalMinutes = 35791
         End If
         MessageBox.Show(LookupString(12816))
         ' Zero, negative or empty input turns the connection-time timer off instead of setting an
         ' interval.
-        If _selectedIndex > 0 Then
-            Me.TCheck.Interval = _selectedIndex * 60000
+        If _checkIntervalMinutes > 0 Then
+            Me.TCheck.Interval = _checkIntervalMinutes * 60000
             TCheck.Enabled = True
         Else
             TCheck.Enabled = False
@@ -126,7 +126,7 @@ Partial Public Class Form1
         For Each row As DataGridViewRow In Me.RemoteDataGrid.Rows
             If CBool(row.Cells.Item(LookupString(3642)).Value) = True Then
                 xpCheck = True
-                If GetMstscConnectCount() < 6 Then
+                If GetMstscMajorVersion() < 6 Then
                     OpenRemoteDesktopxp(row, False)
                 Else
                     OpenRemoteDesktop(row, True)
@@ -136,7 +136,7 @@ Partial Public Class Form1
         ' When no row is checked, every row in the grid is opened.
         If xpCheck = False Then
             For Each row As DataGridViewRow In Me.RemoteDataGrid.Rows
-                If GetMstscConnectCount() < 6 Then
+                If GetMstscMajorVersion() < 6 Then
                     OpenRemoteDesktopxp(row, False)
                 Else
                     OpenRemoteDesktop(row, True)

@@ -61,14 +61,14 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub CenterControls(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label6.Click
+    Private Sub SetHalfWidthHeight(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label6.Click
         ' The result is half the working area, rounded down. For example, 1920x1040 gives
         ' 960x520.
         TextBox1.Text = System.Math.Truncate(System.Windows.Forms.SystemInformation.WorkingArea.Width / 2)
         TextBox2.Text = System.Math.Truncate(System.Windows.Forms.SystemInformation.WorkingArea.Height / 2)
     End Sub
 
-    Private Sub SetSplitWidthHeight(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label7.Click
+    Private Sub SetThirdWidthHalfHeight(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label7.Click
         ' This is a third of the width and half of the height. For example, 1920x1040 gives
         ' 640x520.
         TextBox1.Text = System.Math.Truncate(System.Windows.Forms.SystemInformation.WorkingArea.Width / 3)
@@ -106,7 +106,7 @@ Partial Public Class Form1
             Dim hts As DataGridView.HitTestInfo = Me.DataGridView1.HitTest(e.X, e.Y)
             ' HitTest gives -1 when the press is not on a data row, for example on a header or
             ' on empty grid space. The index is kept as a string.
-            SelectedValue = hts.RowIndex
+            MouseRowIndex = hts.RowIndex
         Catch ex As Exception
 
         End Try
@@ -116,10 +116,10 @@ Partial Public Class Form1
         Try
             ' A stored -1 copies nothing. A failed conversion or row lookup goes to the outer
             ' Catch, so nothing is copied and no message is shown.
-            If CDbl(SelectedValue) > -1 Then
+            If CDbl(MouseRowIndex) > -1 Then
                 Dim sb As New System.Text.StringBuilder
 
-                Dim row As DataGridViewRow = DataGridView1.Rows(CInt(SelectedValue))
+                Dim row As DataGridViewRow = DataGridView1.Rows(CInt(MouseRowIndex))
 
                 ' Unlike the checked-rows copy, a single-row copy starts with a leading
                 ' separator.
@@ -156,20 +156,20 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub LoadSavedHost(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
+    Private Sub ApplyConnectOption(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
         AppContext.AppOptions.ConnectChecked = CheckBox2.Checked
     End Sub
 
-    Private Sub LogConnectionInfo(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
+    Private Sub SaveConnectOption(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
         ' The Boolean is written as the text "True" or "False".
         IniFile.WriteValue(LookupString(3496), LookupString(13318), CheckBox2.Checked.ToString)
     End Sub
 
-    Private Sub ApplyCheckBoxOption(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptionCheckBox.CheckedChanged
+    Private Sub ApplyImageOption(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptionCheckBox.CheckedChanged
         AppContext.AppOptions.ImageOptionChecked = OptionCheckBox.Checked
     End Sub
 
-    Private Sub LogCheckboxValue(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptionCheckBox.CheckedChanged
+    Private Sub SaveImageOption(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptionCheckBox.CheckedChanged
         IniFile.WriteValue(LookupString(3496), LookupString(13330), OptionCheckBox.Checked.ToString)
     End Sub
 
@@ -201,17 +201,17 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ConnectToServer(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+    Private Sub CheckForUpdate(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Try
-            Call GetAndUpdateVariousInfo(LookupString(13352))
+            Call CheckLatestVersion(LookupString(13352))
         Catch ex As Exception
 
         End Try
     End Sub
 
-    Private Sub RetryConnect(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
+    Private Sub CheckForUpdateSecondUrl(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         Try
-            Call GetAndUpdateVariousInfo(LookupString(13464))
+            Call CheckLatestVersion(LookupString(13464))
         Catch ex As Exception
         End Try
     End Sub

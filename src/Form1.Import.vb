@@ -25,15 +25,15 @@ Partial Public Class Form1
 
         e.Effect = DragDropEffects.Move
     End Sub
-    Public Sub importsData()
+    Public Sub ImportData()
         Dim OpenFileDialog1 As New OpenFileDialog
         OpenFileDialog1.Filter = ""
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Dim lujing() As String = OpenFileDialog1.FileNames
+            Dim fileNames() As String = OpenFileDialog1.FileNames
 
-            For i = 0 To lujing.Length - 1
-                Dim pathName As String = lujing(i)
-                My.Forms.Form3.lujing = pathName
+            For i = 0 To fileNames.Length - 1
+                Dim pathName As String = fileNames(i)
+                My.Forms.Form3.FilePath = pathName
 
                 My.Forms.Form3.ShowDialog()
             Next
@@ -73,9 +73,9 @@ Partial Public Class Form1
             Dim is_ok As Boolean = File.Exists(filename)
             If is_ok Then
                 If nr = "" Then
-                    If daorubianma = "ANSI" Then
+                    If ImportEncoding = "ANSI" Then
                         s = File.ReadAllLines(filename, System.Text.Encoding.Default)
-                        daorubianma = ""
+                        ImportEncoding = ""
                     Else
                         s = File.ReadAllLines(filename)
                     End If

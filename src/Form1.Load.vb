@@ -8,8 +8,8 @@ Partial Public Class Form1
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         RemoteDataGrid = DataGridView1
-        tongji = New Dictionary(Of String, Integer)
-        tongff = New Dictionary(Of String, String)
+        CategoryCounts = New Dictionary(Of String, Integer)
+        SeenCategories = New Dictionary(Of String, String)
         ' 0 tick, 1 edit link, 2 category, 3, 4 name, 5 address, 6 account, 7 password, 8 status, 9 expiry date.
         For Each id As Integer In {3642, 3658, 3674, 3682, 3692, 3706, 3726, 3740, 3754, 3762}
             Dim column As DataGridViewColumn
@@ -37,8 +37,8 @@ Partial Public Class Form1
             cbKeys.SelectedItem = key
             ApplyHotKey(cbKeys, EventArgs.Empty)
         End If
-        HandleResize(RadioButton1, EventArgs.Empty)
-        SetupButtonText()
+        UseWorkingAreaSize(RadioButton1, EventArgs.Empty)
+        LoadServerList()
     End Sub
 
     ' The status line beside Button5.
@@ -64,16 +64,16 @@ Partial Public Class Form1
         Next
     End Sub
 
-    Public Sub outports()
+    Public Sub ExportData()
         Dim dialog As New SaveFileDialog With {.Filter = "Excel (*.xls)|*.xls|Excel (*.xlsx)|*.xlsx"}
-        If dialog.ShowDialog() = DialogResult.OK Then outports(dialog.FileName)
+        If dialog.ShowDialog() = DialogResult.OK Then ExportData(dialog.FileName)
     End Sub
 
     ''' <summary>
     ''' Writes every row as an Excel row of the 8 saved fields (columns 2-9, the status left empty),
     ''' the form Form3 reads back.
     ''' </summary>
-    Public Sub outports(ByVal filename As String)
+    Public Sub ExportData(ByVal filename As String)
         Dim book As IWorkbook = If(filename.ToLower().EndsWith(".xlsx"), CType(New XSSFWorkbook(), IWorkbook), New HSSFWorkbook())
         Dim sheet As ISheet = book.CreateSheet()
         For Each row As DataGridViewRow In DataGridView1.Rows
@@ -91,7 +91,7 @@ Partial Public Class Form1
     ''' The major version of the remote desktop client; 0 where there is none. Below 6 the xp path
     ''' opens the sessions.
     ''' </summary>
-    Public Function GetMstscConnectCount() As Integer
+    Public Function GetMstscMajorVersion() As Integer
         Dim mstsc As String = Path.Combine(Environment.SystemDirectory, "mstsc.exe")
         If Not File.Exists(mstsc) Then Return 0
         Return FileVersionInfo.GetVersionInfo(mstsc).FileMajorPart
@@ -108,7 +108,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Fetches the newest version number at url and tells the user whether it is newer than this one.
     ''' </summary>
-    Public Sub GetAndUpdateVariousInfo(ByVal url As String)
+    Public Sub CheckLatestVersion(ByVal url As String)
         Dim text As String = Nothing
         Try
             text = WebRequestHelpers.WebFetcher.GetText(url)
@@ -118,10 +118,10 @@ Partial Public Class Form1
             MsgBox("无法连接服务器！", MsgBoxStyle.OkOnly)
             Return
         End If
-        banbenhao = text.Trim()
+        LatestVersion = text.Trim()
         Dim newest As Version = Nothing
-        UpdateApplied = Version.TryParse(banbenhao, newest) AndAlso newest > New Version(AppContext.AppOptions.Version)
-        MsgBox(If(UpdateApplied, "发现新版本：" & banbenhao, "已是最新版本。"), MsgBoxStyle.OkOnly)
+        UpdateApplied = Version.TryParse(LatestVersion, newest) AndAlso newest > New Version(AppContext.AppOptions.Version)
+        MsgBox(If(UpdateApplied, "发现新版本：" & LatestVersion, "已是最新版本。"), MsgBoxStyle.OkOnly)
     End Sub
 
     Private Function CompareStrings(ByVal a As String, ByVal b As String) As Integer
@@ -137,7 +137,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub AddServer(ByVal sender As Object, ByVal e As EventArgs) Handles Button7.Click
-        Form2.xgid = -1
+        Form2.EditRowIndex = -1
         For Each field As Control In {Form2.ComboBox1, Form2.TextBox1, Form2.TextBox2, Form2.TextBox3, Form2.TextBox4, Form2.TextBox5, Form2.TextBox6}
             field.Text = ""
         Next

@@ -12,12 +12,12 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Visible rows only. When _isImporting is True, every visible row is checked; otherwise each
+    ''' Visible rows only. When _tickAllNext is True, every visible row is checked; otherwise each
     ''' visible row's check is inverted. The flag flips after each call, so calls alternate between
     ''' the two modes.
     ''' </summary>
-    Public Sub SelectAllOrRe() Handles Button8.Click
-        Dim flag As Boolean = _isImporting
+    Public Sub TickAllOrInvert() Handles Button8.Click
+        Dim flag As Boolean = _tickAllNext
         If flag Then
             For Each r As DataGridViewRow In RemoteDataGrid.Rows
                 Dim b As Boolean = r.Visible
@@ -33,24 +33,24 @@ Partial Public Class Form1
                 End If
             Next
         End If
-        _isImporting = Not _isImporting
+        _tickAllNext = Not _tickAllNext
     End Sub
 
-    Private Sub ActivateAndRefresh(sender As Object, e As EventArgs) Handles 显示ToolStripMenuItem.Click
+    Private Sub HandleShowClick(sender As Object, e As EventArgs) Handles 显示ToolStripMenuItem.Click
         Show()
         Activate()
     End Sub
 
-    Private Sub HandleFormLoad(sender As Object, e As EventArgs) Handles ExitToolStripMenuItem.Click, Button1.Click
+    Private Sub HandleExitClick(sender As Object, e As EventArgs) Handles ExitToolStripMenuItem.Click, Button1.Click
         Close()
     End Sub
 
     Private Sub HandleImportClick(sender As Object, e As EventArgs) Handles ToolStripMenuItem1.Click
-        importsData()
+        ImportData()
     End Sub
 
     Private Sub HandleExportClick2(sender As Object, e As EventArgs) Handles ToolStripMenuItem2.Click
-        outports()
+        ExportData()
     End Sub
 
     Private Sub HandleDeleteClick2(sender As Object, e As EventArgs) Handles ToolStripMenuItem3.Click
@@ -72,7 +72,7 @@ Partial Public Class Form1
                 Dim flag2 As Boolean = RemoteDataGrid.Columns(e.ColumnIndex).Name.Equals(LookupString(3658))
                 If flag2 Then
                     Try
-                        Form2.xgid = e.RowIndex
+                        Form2.EditRowIndex = e.RowIndex
                     Catch ex As Exception
                     End Try
                     Try

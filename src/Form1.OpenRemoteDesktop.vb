@@ -82,7 +82,7 @@ Partial Public Class Form1
                     ' 678.
                     rdp1.RdpClient.Width = CInt(CDbl(TextBox1.Text) - 30)
                     rdp1.RdpClient.Height = CInt(CDbl(TextBox2.Text) - 90)
-                    rdp1.TabPages = tabpage
+                    rdp1.TabPage = tabpage
 
                     ' The tab's handle is the key that later finds this tab's client.
                     If Not AppContext.AppOptions.XpCollection.ContainsKey(tabpage.Handle) Then
@@ -124,8 +124,8 @@ Partial Public Class Form1
                     Mstsc.Server = servers(0)
                     Mstsc.Mstscport = p1
                     ' The separate window gets the entered size unchanged.
-                    Mstsc.plk = CInt(TextBox1.Text)
-                    Mstsc.plg = CInt(TextBox2.Text)
+                    Mstsc.WindowWidth = CInt(TextBox1.Text)
+                    Mstsc.WindowHeight = CInt(TextBox2.Text)
                     Mstsc.username = CStr(row.Cells(LookupString(3726)).Value)
                     Mstsc.password = CStr(row.Cells(LookupString(3740)).Value)
                     Mstsc.row = row

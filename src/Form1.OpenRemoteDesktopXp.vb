@@ -68,7 +68,7 @@ Partial Public Class Form1
                     ' silently.
                     ocrdp.rdp.Width = Me.TextBox1.Text - 30
                     ocrdp.rdp.Height = Me.TextBox2.Text - 90
-                    ocrdp.TabPages = newdMainTabPage
+                    ocrdp.TabPage = newdMainTabPage
                     ' Reading Handle forces the tab's window handle to be created before it is
                     ' used as the key.
                     Dim IsExistTab As Boolean = Not AppContext.AppOptions.XpCollection.ContainsKey(newdMainTabPage.Handle)
@@ -107,8 +107,8 @@ Partial Public Class Form1
                     cr = New RemoteDesktopxp
                     cr.Server = serverip(0)
                     cr.Mstscport = port
-                    cr.plk = TextBox1.Text
-                    cr.plg = TextBox2.Text
+                    cr.WindowWidth = TextBox1.Text
+                    cr.WindowHeight = TextBox2.Text
                     cr.UserName = row.Cells(LookupString(3726)).Value
                     cr.Password = row.Cells(LookupString(3740)).Value
                     cr.row = row

@@ -13,7 +13,7 @@ Imports jdcs
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub CenterOnWorkingArea(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton3.Click
+    Private Sub UseHalfWorkingAreaSize(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton3.Click
         Dim r As System.Drawing.Rectangle
         AppContext.AppOptions.ScreenMode = 2
         AppContext.AppOptions.IsFullScreen = False

@@ -5,7 +5,7 @@ Imports System.Management
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Protected Sub btnCik(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Protected Sub PictureBox_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim Pic As System.Windows.Forms.PictureBox = DirectCast(sender, PictureBox)
         ' Tiles with an empty Name have no entries, so the click does nothing.
         Dim ischecked As Boolean = Pic.Name <> ""

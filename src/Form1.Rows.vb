@@ -56,7 +56,7 @@ Partial Public Class Form1
         SplitContainer1.SplitterDistance = Me.Height
     End Sub
 
-    Private Sub SetupButtonText()
+    Private Sub LoadServerList()
         RefreshStatusLabel()
         ReadFileAllText()
         Button1.Text = Resources.StringResources.GetString(12844)
@@ -66,7 +66,7 @@ Partial Public Class Form1
         ReadFileAllText()
     End Sub
 
-    Private Sub ResetState() Handles Button5.Click
+    Private Sub ReloadServerList() Handles Button5.Click
         ' The grid and entries are emptied first so the reload starts from an empty list.
         RemoteDataGrid.Rows.Clear()
         AppContext.AppOptions.CachePool.Clear()

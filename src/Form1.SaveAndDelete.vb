@@ -6,8 +6,8 @@ Partial Public Class Form1
 
     Public Sub saveData()
         Try
-            tongjiy = ""
-            tongff.Clear()
+            CategoryList = ""
+            SeenCategories.Clear()
             Dim d As New StringBuilder
             For Each dv As DataGridViewRow In Me.DataGridView1.Rows
                 Dim notgrid As Integer = dv.Cells.Count - 2
@@ -26,17 +26,17 @@ Partial Public Class Form1
                     d.Append(",")
                     If DataGridView1.Columns(cnt).Name.Contains(LookupString(3674)) Then
                         '新增默认值
-                        flagTff = tongff.ContainsKey(Convert.ToString(dv.Cells(cnt).Value))
-                        ' tongff is a seen-set, so each category value enters tongjiy only once,
-                        ' in first-seen order.
+                        flagTff = SeenCategories.ContainsKey(Convert.ToString(dv.Cells(cnt).Value))
+                        ' SeenCategories is a seen-set, so each category value enters CategoryList only
+                        ' once, in first-seen order.
                         If Not flagTff Then
-                            flagTjy = tongjiy = ""
+                            flagTjy = CategoryList = ""
                             If flagTjy Then
-                                tongjiy = Convert.ToString(dv.Cells(cnt).Value)
+                                CategoryList = Convert.ToString(dv.Cells(cnt).Value)
                             Else
-                                tongjiy = tongjiy + "|" + dv.Cells(cnt).Value
+                                CategoryList = CategoryList + "|" + dv.Cells(cnt).Value
                             End If
-                            tongff.Add(Convert.ToString(dv.Cells(cnt).Value), CStr(dv.Cells(cnt).Value))
+                            SeenCategories.Add(Convert.ToString(dv.Cells(cnt).Value), CStr(dv.Cells(cnt).Value))
                         End If
                     End If
                 Next
@@ -49,8 +49,8 @@ Partial Public Class Form1
             If _blankCount = 0 Then
                 File.WriteAllText(String.Format(LookupString(1314), AppContext.AppOptions.AppPath), AppContext.AppOptions.EncryptString(d.ToString(), LookupString(11982), LookupString(12002)))
                 ComboBox1.Items.Clear()
-                ComboBox1.Items.AddRange(tongjiy.Split("|"c))
-                File.WriteAllText(String.Format(LookupString(3336), AppContext.AppOptions.AppPath), tongjiy, Encoding.Default)
+                ComboBox1.Items.AddRange(CategoryList.Split("|"c))
+                File.WriteAllText(String.Format(LookupString(3336), AppContext.AppOptions.AppPath), CategoryList, Encoding.Default)
             End If
             _blankCount = 0
         Catch ex As Exception
@@ -58,11 +58,11 @@ Partial Public Class Form1
             errMsg(ex.Message)
         End Try
         ' Outside the Try, so the totals refresh even when saving fails.
-        ttdd()
+        ShowCategoryTotals()
     End Sub
 
-    Public Sub ttdd()
-        tongji.Clear()
+    Public Sub ShowCategoryTotals()
+        CategoryCounts.Clear()
         For jy As Integer = 0 To Me.DataGridView1.Rows.Count - 1
             Try
                 ' Removing "-" and "'" merges keys, e.g. "A-B" and "AB" count together. An empty
@@ -72,18 +72,18 @@ Partial Public Class Form1
                 Dim flagT As Boolean
                 flagT = key <> ""
                 If flagT Then
-                    flag = tongji.ContainsKey(key)
+                    flag = CategoryCounts.ContainsKey(key)
                     If flag Then
-                        tongji(key) = tongji(key) + 1
+                        CategoryCounts(key) = CategoryCounts(key) + 1
                     Else
-                        tongji.Add(key, 1)
+                        CategoryCounts.Add(key, 1)
                     End If
                 Else
                     ' Rows with an empty key are totalled under this fixed bucket.
-                    If tongji.ContainsKey("行业苦力") Then
-                        tongji("行业苦力") = tongji("行业苦力") + 1
+                    If CategoryCounts.ContainsKey("行业苦力") Then
+                        CategoryCounts("行业苦力") = CategoryCounts("行业苦力") + 1
                     Else
-                        tongji.Add("行业苦力", 1)
+                        CategoryCounts.Add("行业苦力", 1)
                     End If
                 End If
             Catch exy As Exception
@@ -92,7 +92,7 @@ Partial Public Class Form1
         Next
 
         Dim s As String = "行业统计信息，记录数：" & Me.DataGridView1.Rows.Count.ToString() & LookupString(12450)
-        For Each kv As KeyValuePair(Of String, Integer) In tongji
+        For Each kv As KeyValuePair(Of String, Integer) In CategoryCounts
             Console.WriteLine(kv.Key & LookupString(12458) & CStr(kv.Value))
             s = s & kv.Key & LookupString(12464) & kv.Value.ToString() & LookupString(12450)
         Next
@@ -100,11 +100,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub HandleExportClick(ByVal e As Object, ByVal g As System.EventArgs) Handles 导出ToolStripMenuItem.Click
-        outports()
+        ExportData()
     End Sub
 
     Private Sub HandleImportClick2(ByVal e As Object, ByVal g As System.EventArgs) Handles btimport.Click, 导入ToolStripMenuItem.Click
-        importsData()
+        ImportData()
     End Sub
 
     Public Sub delData()
@@ -129,7 +129,7 @@ Partial Public Class Form1
         delData()
     End Sub
 
-    Private Sub HandleResize(ByVal e As Object, ByVal g As System.EventArgs) Handles RadioButton1.Click
+    Private Sub UseWorkingAreaSize(ByVal e As Object, ByVal g As System.EventArgs) Handles RadioButton1.Click
         ' Mode 0 uses the working area and mirrors it into the size boxes.
         AppContext.AppOptions.ScreenMode = 0
         AppContext.AppOptions.IsCustomSize = False
@@ -140,7 +140,7 @@ Partial Public Class Form1
         TextBox2.Text = CStr(SystemInformation.WorkingArea.Height)
     End Sub
 
-    Private Sub RestoreWindowSize(ByVal e As Object, ByVal g As System.EventArgs) Handles RadioButton2.Click
+    Private Sub UseMonitorSize(ByVal e As Object, ByVal g As System.EventArgs) Handles RadioButton2.Click
         ' Mode 1 uses the full primary monitor size; the size boxes are left unchanged.
         AppContext.AppOptions.ScreenMode = 1
         AppContext.AppOptions.IsCustomSize = False

@@ -20,20 +20,20 @@ Partial Public Class Form1
     Private _lastUpdated As DateTime
     Private _blankCount As Integer
     Private _processedCount As Integer
-    Private _isImporting As Boolean
+    Private _tickAllNext As Boolean
     Private _lastSaveTime As DateTime
-    Private _selectedIndex As Integer
+    Private _checkIntervalMinutes As Integer
     Private _windowHandle As IntPtr
-    Public tongjiy As String
+    Public CategoryList As String
     Private _currentKey As String
     Private _errorCount As Integer
     Private _maxRetries As Integer
-    Public daorubianma As String
-    Public SelectedValue As String
-    Public banbenhao As String
+    Public ImportEncoding As String
+    Public MouseRowIndex As String
+    Public LatestVersion As String
     Public baocunss As Boolean
-    Public tongji As Dictionary(Of String, Integer)
-    Public tongff As Dictionary(Of String, String)
+    Public CategoryCounts As Dictionary(Of String, Integer)
+    Public SeenCategories As Dictionary(Of String, String)
     Public UpdateApplied As Boolean
     Friend WithEvents SplitContainer1 As SplitContainer
     Friend WithEvents btdel As Button

@@ -2,13 +2,13 @@ Imports System.IO
 Imports System.Text
 
 ''' <summary>
-''' The server editor: xgid is the grid row edited, -1 for a new one. ComboBox1 and TextBox1..6
-''' follow the grid's columns 2-9 without the status column 8.
+''' The server editor: EditRowIndex is the grid row edited, -1 for a new one. ComboBox1 and
+''' TextBox1..6 follow the grid's columns 2-9 without the status column 8.
 ''' </summary>
 Public Class Form2
     Inherits Form
 
-    Public xgid As Integer = -1
+    Public EditRowIndex As Integer = -1
     Friend WithEvents ComboBox1 As New ComboBox
     Friend TextBox1 As New TextBox, TextBox2 As New TextBox, TextBox3 As New TextBox
     Friend TextBox4 As New TextBox, TextBox5 As New TextBox, TextBox6 As New TextBox
@@ -52,7 +52,7 @@ Public Class Form2
         AppContext.AppOptions.EntryValue5 = TextBox4.Text
         AppContext.AppOptions.EntryValue6 = TextBox5.Text
         AppContext.AppOptions.EntryValue7 = TextBox6.Text
-        AppContext.AppOptions.EditIndex = xgid
+        AppContext.AppOptions.EditIndex = EditRowIndex
         My.Forms.Form1.PopulateRows()
         My.Forms.Form1.saveData()
         Close()

@@ -3,13 +3,13 @@ Imports System.Text
 Imports NPOI.SS.UserModel
 
 ''' <summary>
-''' The import dialog for one chosen file (lujing): the encoding of a text file, ANSI or UTF-8; an
+''' The import dialog for one chosen file (FilePath): the encoding of a text file, ANSI or UTF-8; an
 ''' Excel file's first sheet is read with NPOI, one server a row.
 ''' </summary>
 Public Class Form3
     Inherits Form
 
-    Public lujing As String
+    Public FilePath As String
     Friend RadioButton1 As New RadioButton With {.Text = "ANSI", .Location = New Point(12, 40), .AutoSize = True}
     Friend RadioButton2 As New RadioButton With {.Text = "UTF-8", .Location = New Point(110, 40), .AutoSize = True, .Checked = True}
     Friend WithEvents Button1 As New Button With {.Text = LookupString(13698), .Location = New Point(200, 70)}
@@ -23,7 +23,7 @@ Public Class Form3
     End Sub
 
     Private Sub Form3_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.VisibleChanged
-        FileLabel.Text = Path.GetFileName(lujing)
+        FileLabel.Text = Path.GetFileName(FilePath)
     End Sub
 
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
@@ -32,14 +32,14 @@ Public Class Form3
     End Sub
 
     Public Sub Import()
-        Dim extension As String = Path.GetExtension(lujing).ToLower()
+        Dim extension As String = Path.GetExtension(FilePath).ToLower()
         If extension <> ".xls" AndAlso extension <> ".xlsx" Then
-            If RadioButton1.Checked Then My.Forms.Form1.daorubianma = "ANSI"
-            My.Forms.Form1.ReadFileAllText(lujing)
+            If RadioButton1.Checked Then My.Forms.Form1.ImportEncoding = "ANSI"
+            My.Forms.Form1.ReadFileAllText(FilePath)
             Return
         End If
         Dim text As New StringBuilder
-        Using stream As FileStream = File.OpenRead(lujing)
+        Using stream As FileStream = File.OpenRead(FilePath)
             Dim sheet As ISheet = WorkbookFactory.Create(stream).GetSheetAt(0)
             For Each row As IRow In sheet
                 Dim fields(7) As String
@@ -49,6 +49,6 @@ Public Class Form3
                 text.Append(String.Join(",", fields)).Append(vbNewLine)
             Next
         End Using
-        My.Forms.Form1.ReadFileAllText(lujing, text.ToString())
+        My.Forms.Form1.ReadFileAllText(FilePath, text.ToString())
     End Sub
 End Class

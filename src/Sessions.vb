@@ -2,7 +2,7 @@ Imports AppContext
 Imports AxMSTSCLib
 
 ''' <summary>
-''' One remote desktop session through the older client, in a tab of labelrdp (TabPages) or in a
+''' One remote desktop session through the older client, in a tab of labelrdp (TabPage) or in a
 ''' RemoteDesktopxp window. It is recorded in OpenSessions under "host:port:account" until it ends,
 ''' and writes its outcome into the row's status column. With IsCheck it closes itself once the
 ''' outcome is known.
@@ -23,7 +23,7 @@ Public Class rdpaxp
     ' The tab this session shows in. Its caller reads the page's Handle before labelrdp is shown;
     ' under Mono a page whose window is made before its tab control's is never drawn, so the tab
     ' control's window is made first.
-    Public Property TabPages As TabPage
+    Public Property TabPage As TabPage
         Get
             Return Page
         End Get
@@ -116,13 +116,13 @@ Public Class RdpConnection
 End Class
 
 ''' <summary>
-''' One session in its own window of plk x plg through the older client; closing the window ends it.
+''' One session in its own window of WindowWidth x WindowHeight through the older client; closing the window ends it.
 ''' </summary>
 Public Class RemoteDesktopxp
     Inherits Form
     Public Server As String
     Public Mstscport As Integer
-    Public plk, plg As Integer
+    Public WindowWidth, WindowHeight As Integer
     Public UserName, Password As String
     Public row As DataGridViewRow
     Public IsCheck As Boolean
@@ -139,7 +139,7 @@ Public Class RemoteDesktopxp
     End Sub
 
     Private Sub RemoteDesktopxp_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
-        ClientSize = New Size(plk, plg)
+        ClientSize = New Size(WindowWidth, WindowHeight)
         Text = Server
         Session.IsCheck = IsCheck
         Session.Connect(Server, CStr(Mstscport), UserName, Password, row)

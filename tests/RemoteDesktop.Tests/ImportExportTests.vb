@@ -6,7 +6,7 @@ Public Class ImportExportTests
     ' Imports one file through the import dialog, with the ANSI choice or not.
     Private Shared Sub ImportThroughDialog(ByVal file As String, Optional ByVal ansi As Boolean = False)
         Dim dialog As Form3 = RemoteDesktop.My.MyProject.Forms.Form3
-        dialog.lujing = file
+        dialog.FilePath = file
         OnDialog = Sub(f)
                        If ansi Then dialog.RadioButton1.Checked = True Else dialog.RadioButton2.Checked = True
                        dialog.Button1.PerformClick()
@@ -39,7 +39,7 @@ Public Class ImportExportTests
                 IO.File.WriteAllText(file, "web,,café,10.0.0.1,admin,pw,,|", Encoding.Default)
                 ImportThroughDialog(file, ansi:=True)
                 Assert.Equal({"café"}, Names(form))
-                Assert.Equal("", form.daorubianma)
+                Assert.Equal("", form.ImportEncoding)
             End Sub)
     End Sub
 
@@ -52,8 +52,8 @@ Public Class ImportExportTests
                 form.AddLine("web,,alpha,10.0.0.1,admin,pw,,2030-01-01|web,,beta,10.0.0.2,admin,pw,,|db,,gamma,10.0.0.3,root,pw,,|")
                 form.DataGridView1.Rows(0).Cells(8).Value = "connected"
                 Dim file As String = Path.Combine(Folder, name)
-                form.outports(file)
-                form.SelectAllOrRe()
+                form.ExportData(file)
+                form.TickAllOrInvert()
                 OnDialog = Sub(f) f.DialogResult = DialogResult.Yes
                 form.delData()
                 Assert.Equal(0, form.DataGridView1.Rows.Count)

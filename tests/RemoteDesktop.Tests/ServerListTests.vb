@@ -77,7 +77,7 @@ Public Class ServerListTests
         Run(Sub()
                 Dim form = Start()
                 form.AddLine(ThreeRows)
-                form.SelectAllOrRe()
+                form.TickAllOrInvert()
                 OnDialog = Sub(f) f.DialogResult = DialogResult.No
                 form.btdel.PerformClick()
                 Assert.Equal(3, form.DataGridView1.Rows.Count)
