@@ -7,12 +7,12 @@ Partial Public Class Form1
         Try
             AppContext.AppOptions.IsHidden = False
             If e.RowIndex > -1 Then
-                Dim ex As Boolean = False
+                Dim isTickColumn As Boolean = False
                 ' A click in the tick column only toggles that cell and opens nothing.
                 If e.ColumnIndex > -1 AndAlso RemoteDataGrid.Columns(e.ColumnIndex).HeaderText = LookupString(3642) Then
-                    ex = True
+                    isTickColumn = True
                 End If
-                If ex = False Then
+                If Not isTickColumn Then
                     ' Below six, rows open through OpenRemoteDesktopxp; at six or more, through
                     ' OpenRemoteDesktop.
                     If GetMstscMajorVersion() < 6 Then
@@ -50,7 +50,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnHelpClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label9.Click
-        Process.Start(CStr(Globals.GlobalState.HelpUrl))
+        Process.Start(Globals.GlobalState.HelpUrl)
     End Sub
 
     Private Sub ApplyHotKey(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbKeys.SelectionChangeCommitted
@@ -122,10 +122,10 @@ Partial Public Class Form1
     End Sub
 
     Public Sub CheckRemoteDesktop()
-        Dim xpCheck As Boolean = False
+        Dim anyTicked As Boolean = False
         For Each row As DataGridViewRow In Me.RemoteDataGrid.Rows
             If CBool(row.Cells.Item(LookupString(3642)).Value) = True Then
-                xpCheck = True
+                anyTicked = True
                 If GetMstscMajorVersion() < 6 Then
                     OpenRemoteDesktopxp(row, False)
                 Else
@@ -134,7 +134,7 @@ Partial Public Class Form1
             End If
         Next
         ' When no row is checked, every row in the grid is opened.
-        If xpCheck = False Then
+        If Not anyTicked Then
             For Each row As DataGridViewRow In Me.RemoteDataGrid.Rows
                 If GetMstscMajorVersion() < 6 Then
                     OpenRemoteDesktopxp(row, False)

@@ -5,7 +5,7 @@ Partial Public Class Form1
         Dim sb As New System.Text.StringBuilder
 
         For Each row As DataGridViewRow In DataGridView1.Rows
-            Dim isChecked As Boolean = CBool(row.Cells(CStr(LookupString(3642))).Value)
+            Dim isChecked As Boolean = CBool(row.Cells(LookupString(3642)).Value)
 
             If isChecked Then
                 ' Columns 0 and 1 are never exported, and the last column is added after the
@@ -17,13 +17,13 @@ Partial Public Class Form1
                     ' A column whose header matches this text adds only a separator and never
                     ' its cell value.
                     If isSeparatorColumn Then
-                        sb.Append(CStr(LookupString(928)))
+                        sb.Append(LookupString(928))
                     Else
                         ' An empty cell (Nothing) gives an empty field with its separator, so
                         ' later fields keep their places.
                         Try
                             sb.Append(Replace(Convert.ToString(row.Cells(columnIndex).Value), LookupString(3466), ""))
-                            sb.Append(CStr(LookupString(928)))
+                            sb.Append(LookupString(928))
                         Catch ex As Exception
                         End Try
                     End If
@@ -34,7 +34,7 @@ Partial Public Class Form1
                 Catch ex As Exception
                 End Try
 
-                sb.Append(CStr(LookupString(934)))
+                sb.Append(LookupString(934))
             End If
         Next
 
@@ -94,7 +94,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub SaveSettingsToIni(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox3.TextChanged
-        IniFile.WriteValue(CStr(LookupString(12862)), CStr(LookupString(13304)), TextBox3.Text)
+        IniFile.WriteValue(LookupString(12862), LookupString(13304), TextBox3.Text)
     End Sub
 
     Private Sub OnGridCellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)

@@ -70,8 +70,7 @@ Partial Public Class Form1
         Dim overLimit As Integer = 0
         Try
             Dim s() As Object
-            Dim is_ok As Boolean = File.Exists(filename)
-            If is_ok Then
+            If File.Exists(filename) Then
                 If nr = "" Then
                     If ImportEncoding = "ANSI" Then
                         s = File.ReadAllLines(filename, System.Text.Encoding.Default)
@@ -118,8 +117,7 @@ Partial Public Class Form1
                     End If
 
                     Try
-                        Dim u As Boolean = t <> ""
-                        If u Then
+                        If t <> "" Then
                             AddLine(t)
                         End If
                     Catch ex As Exception

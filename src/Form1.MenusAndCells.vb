@@ -17,18 +17,15 @@ Partial Public Class Form1
     ''' the two modes.
     ''' </summary>
     Public Sub TickAllOrInvert() Handles Button8.Click
-        Dim flag As Boolean = _tickAllNext
-        If flag Then
+        If _tickAllNext Then
             For Each r As DataGridViewRow In RemoteDataGrid.Rows
-                Dim b As Boolean = r.Visible
-                If b Then
+                If r.Visible Then
                     r.Cells(LookupString(3642)).Value = True
                 End If
             Next
         Else
             For Each r As DataGridViewRow In RemoteDataGrid.Rows
-                Dim b As Boolean = r.Visible
-                If b Then
+                If r.Visible Then
                     r.Cells(LookupString(3642)).Value = Not r.Cells(LookupString(3642)).Value
                 End If
             Next
@@ -67,10 +64,8 @@ Partial Public Class Form1
     Private Sub HandleCellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
         Try
             ' Skips the header row (-1) and column 0, the checkbox column.
-            Dim flag As Boolean = e.RowIndex > -1 AndAlso e.ColumnIndex > 0
-            If flag Then
-                Dim flag2 As Boolean = RemoteDataGrid.Columns(e.ColumnIndex).Name.Equals(LookupString(3658))
-                If flag2 Then
+            If e.RowIndex > -1 AndAlso e.ColumnIndex > 0 Then
+                If RemoteDataGrid.Columns(e.ColumnIndex).Name.Equals(LookupString(3658)) Then
                     Try
                         Form2.EditRowIndex = e.RowIndex
                     Catch ex As Exception
@@ -87,8 +82,7 @@ Partial Public Class Form1
                     Catch ex As Exception
                     End Try
                     Try
-                        Dim flag3 As Boolean = RemoteDataGrid.Rows(e.RowIndex).Cells(LookupString(3762)).Value.ToString() <> ""
-                        If flag3 Then
+                        If RemoteDataGrid.Rows(e.RowIndex).Cells(LookupString(3762)).Value.ToString() <> "" Then
                             Form2.TextBox6.Text = RemoteDataGrid.Rows(e.RowIndex).Cells(LookupString(3762)).Value.ToString()
                         End If
                     Catch ex As Exception
@@ -101,19 +95,15 @@ Partial Public Class Form1
                     ' Modal, so the grid stays blocked until the editor closes.
                     Form2.ShowDialog()
                 Else
-                    Dim flag4 As Boolean = RemoteDataGrid.Columns(e.ColumnIndex).Name.Equals(LookupString(3762))
-                    If flag4 Then
+                    If RemoteDataGrid.Columns(e.ColumnIndex).Name.Equals(LookupString(3762)) Then
                         ' Only rows already painted red can be renewed.
-                        Dim flag5 As Boolean = RemoteDataGrid.Rows(e.RowIndex).DefaultCellStyle.BackColor = Color.Red
-                        If flag5 Then
+                        If RemoteDataGrid.Rows(e.RowIndex).DefaultCellStyle.BackColor = Color.Red Then
                             Dim dateTime As Date = Now
                             Dim value As String = CStr(RemoteDataGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
-                            Dim flag6 As Boolean = Not String.IsNullOrEmpty(value) AndAlso Date.TryParse(value, dateTime)
-                            If flag6 Then
+                            If Not String.IsNullOrEmpty(value) AndAlso Date.TryParse(value, dateTime) Then
                                 ' Compared with the date part of Now, so a date equal to today is
                                 ' not renewed.
-                                Dim flag7 As Boolean = dateTime < Now.Date
-                                If flag7 Then
+                                If dateTime < Now.Date Then
                                     value = Replace(value, LookupString(12662), LookupString(1406))
                                     Try
                                         ' The invariant culture keeps the parse independent of the

@@ -16,8 +16,7 @@ Partial Public Class Form1
     Public Sub OpenRemoteDesktop(ByVal row As DataGridViewRow, ByVal IsCheck As Boolean)
 
         Try
-            Dim ent As Boolean = row Is Nothing
-            If ent Then Exit Sub
+            If row Is Nothing Then Exit Sub
 
             ' Edition 0 opens only the first five rows (index 0 to 4); the limit message is shown
             ' once per LimitNotified flag.

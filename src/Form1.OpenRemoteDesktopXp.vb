@@ -35,8 +35,7 @@ Partial Public Class Form1
         Try
             Dim serverip As String() = row.Cells(LookupString(3706)).Value.ToString.Split(":"c)
             Dim port As Integer = 3389
-            Dim portSingle As Boolean = serverip.Length = 2 'IP上面有端口
-            If portSingle = True Then
+            If serverip.Length = 2 Then 'IP上面有端口
                 If Not Integer.TryParse(serverip(1), port) Then
                     port = 3389
                 End If
@@ -45,9 +44,7 @@ Partial Public Class Form1
                 ' The key includes the account, so the same host and port under a different
                 ' account counts as a separate session.
                 Dim key As String = String.Format("{0}:{1}:{2}", serverip(0), port, row.Cells(LookupString(3726)).Value)
-                ' True means no session is recorded yet for this key.
-                Dim IsExistServer As Boolean = Not AppContext.AppOptions.OpenSessions.ContainsKey(key)
-                If IsExistServer = True Then
+                If Not AppContext.AppOptions.OpenSessions.ContainsKey(key) Then
                     Dim tabkey As String = ""
                     ' This tab name must match the name rebuilt in the Else branch below, or the
                     ' existing tab is never found.
@@ -64,15 +61,13 @@ Partial Public Class Form1
                     labelrdp.TabControl1.Controls.Add(newdMainTabPage)
                     labelrdp.TabControl1.SelectedTab = newdMainTabPage  '视图自动跳到新标签
                     ' The control is 30 px narrower and 90 px shorter than the window size set
-                    ' below. Non-numeric text throws here, and the outer Catch drops the open
-                    ' silently.
+                    ' below. Non-numeric text throws here, and the outer Catch says why.
                     ocrdp.rdp.Width = Me.TextBox1.Text - 30
                     ocrdp.rdp.Height = Me.TextBox2.Text - 90
                     ocrdp.TabPage = newdMainTabPage
                     ' Reading Handle forces the tab's window handle to be created before it is
                     ' used as the key.
-                    Dim IsExistTab As Boolean = Not AppContext.AppOptions.XpCollection.ContainsKey(newdMainTabPage.Handle)
-                    If IsExistTab = True Then
+                    If Not AppContext.AppOptions.XpCollection.ContainsKey(newdMainTabPage.Handle) Then
                         AppContext.AppOptions.XpCollection.Add(newdMainTabPage.Handle, ocrdp.rdp)
                     End If
                     ocrdp.IsCheck = IsCheck

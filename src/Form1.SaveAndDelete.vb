@@ -10,28 +10,21 @@ Partial Public Class Form1
             SeenCategories.Clear()
             Dim d As New StringBuilder
             For Each dv As DataGridViewRow In Me.DataGridView1.Rows
-                Dim notgrid As Integer = dv.Cells.Count - 2
-                Dim flagTjy As Boolean
-                Dim flag As Boolean
-                Dim flagTff As Boolean
                 ' Columns 0 and 1 are skipped and the last column is added after this loop, so
                 ' each row is fields 2..last joined by "," and ended by "|".
-                For cnt As Integer = 2 To notgrid
-                    flag = DataGridView1.Columns(cnt).Name.Contains(LookupString(3754))
+                For cnt As Integer = 2 To dv.Cells.Count - 2
                     ' A matching column is written as an empty field but keeps its comma, so field
                     ' positions stay aligned.
-                    If Not flag Then
+                    If Not DataGridView1.Columns(cnt).Name.Contains(LookupString(3754)) Then
                         d.Append(dv.Cells(cnt).Value)
                     End If
                     d.Append(",")
                     If DataGridView1.Columns(cnt).Name.Contains(LookupString(3674)) Then
                         '新增默认值
-                        flagTff = SeenCategories.ContainsKey(Convert.ToString(dv.Cells(cnt).Value))
                         ' SeenCategories is a seen-set, so each category value enters CategoryList only
                         ' once, in first-seen order.
-                        If Not flagTff Then
-                            flagTjy = CategoryList = ""
-                            If flagTjy Then
+                        If Not SeenCategories.ContainsKey(Convert.ToString(dv.Cells(cnt).Value)) Then
+                            If CategoryList = "" Then
                                 CategoryList = Convert.ToString(dv.Cells(cnt).Value)
                             Else
                                 CategoryList = CategoryList + "|" + dv.Cells(cnt).Value
@@ -68,12 +61,8 @@ Partial Public Class Form1
                 ' Removing "-" and "'" merges keys, e.g. "A-B" and "AB" count together. An empty
                 ' cell (Nothing) counts as an empty key.
                 Dim key As String = Convert.ToString(Me.DataGridView1.Rows(jy).Cells(2).Value).Replace("-", "").Replace("'", "")
-                Dim flag As Boolean
-                Dim flagT As Boolean
-                flagT = key <> ""
-                If flagT Then
-                    flag = CategoryCounts.ContainsKey(key)
-                    If flag Then
+                If key <> "" Then
+                    If CategoryCounts.ContainsKey(key) Then
                         CategoryCounts(key) = CategoryCounts(key) + 1
                     Else
                         CategoryCounts.Add(key, 1)
@@ -108,12 +97,9 @@ Partial Public Class Form1
     End Sub
 
     Public Sub delData()
-        Dim ck As Boolean
-        ck = MsgBox("是否删除当前行数据", MsgBoxStyle.YesNo, "提示") = MsgBoxResult.Yes
-        If Not ck Then Return
-        Dim big As Integer = Me.DataGridView1.Rows.Count - 1
+        If MsgBox("是否删除当前行数据", MsgBoxStyle.YesNo, "提示") <> MsgBoxResult.Yes Then Return
         ' Walk backwards so RemoveAt does not shift rows not yet visited.
-        For k As Integer = big To 0 Step -1
+        For k As Integer = Me.DataGridView1.Rows.Count - 1 To 0 Step -1
             ' The cache entry is removed before the row, while its cells can still be read; its
             ' key is the two cell values joined with no separator.
             If CBool(Me.DataGridView1.Rows(k).Cells(0).Value) Then

@@ -26,10 +26,8 @@ Partial Public Class labelrdp
             Dim brush As Brush
             Dim textBrush As Brush
             Dim rect As Rectangle
-            Dim bln As Boolean
             ' e.Index can be past the last page, for example just after a removal.
-            bln = Me.TabControl1.TabPages.Count > e.Index
-            If bln Then
+            If Me.TabControl1.TabPages.Count > e.Index Then
                 Dim container As System.Drawing.Drawing2D.GraphicsContainer = e.Graphics.BeginContainer()
                 rect = Me.TabControl1.GetTabRect(e.Index)
                 rect.Y = 4
@@ -122,8 +120,7 @@ Partial Public Class labelrdp
     ''' </summary>
     Private Sub TabControl1_Selected(sender As Object, e As TabControlEventArgs) Handles TabControl1.Selected
         Try
-            Dim b As Boolean = e.TabPageIndex = -1
-            If b Then
+            If e.TabPageIndex = -1 Then
                 Me.TClose.Enabled = True
             End If
 
