@@ -159,5 +159,4 @@ Public Class RemoteDesktop
     Public Sub New()
         MyBase.New(New RdpConnection())
     End Sub
-
 End Class
